@@ -9,7 +9,7 @@ Public Class HienThiTruong_DAL
     ''' </summary>
     Public Sub New()
         UDB.SetConnectionString(gsConnString)
-        UDB.SetDBType(DatabaseType.SQL)
+        UDB.SetDBType(DatabaseType.SQLServer)
     End Sub
 
     Public Function Load_View_HienThiTruong(ByVal ViewName As String) As DataTable

@@ -98,8 +98,21 @@ Public Class Reports
     Public Sub Insert_Report(ReportName As String, ReportFileName As String, ReportGroup As Integer)
         StoreFile_BaoCaoFileWord(ReportName, ReportFileName, ReportGroup)
     End Sub
+    ''' <summary>
+    ''' Stores ReportDoc as the new content of template ReportID; its id, name and file name stay.
+    ''' </summary>
     Public Sub Update_Report(ReportID As String, ReportDoc As DevExpress.XtraRichEdit.API.Native.Document)
-
+        Try
+            Dim fileBaoCao As String = Directory.GetCurrentDirectory & "\" & Guid.NewGuid().ToString() & ".doc"
+            ReportDoc.SaveDocument(fileBaoCao, DevExpress.XtraRichEdit.DocumentFormat.Doc)
+            Dim p(1) As SqlParameter
+            p(0) = New SqlParameter("@ReportID", New Guid(ReportID))
+            p(1) = New SqlParameter("@ReportData", File.ReadAllBytes(fileBaoCao))
+            File.Delete(fileBaoCao)
+            UDB.ExecuteSP("sp_htBaoCaoFileWord_Update", p)
+        Catch ex As Exception
+            Thongbao(ex.Message, MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)
+        End Try
     End Sub
 
 

@@ -64,7 +64,7 @@ Public Class ThongKeBieuMau_BLL
     Public Function CheckExist_htThongKeBieuMau(ID_thong_ke_bieu_mau As Integer) As Boolean
         Try
             Dim dal As New ThongKeBieuMau_DAL
-            dal.CheckExist_ThongKeBieuMau(ID_thong_ke_bieu_mau)
+            Return dal.CheckExist_ThongKeBieuMau(ID_thong_ke_bieu_mau)
         Catch ex As Exception
             Throw ex
         End Try

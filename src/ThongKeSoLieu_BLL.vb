@@ -26,6 +26,7 @@ Public Class ThongKeSoLieu_BLL
                 CategoryFieldWidth = 40
             End If
             Tieu_de_bieu_mau = dt_ThongKeBieuMau.Rows(0).Item("Tieu_de_bieu_mau").ToString()
+            CategoryViewName = dt_ThongKeBieuMau.Rows(0).Item("CategoryViewName").ToString()
             dtCategoryTable = Load_Table(CategoryTable)
         End If
         Dim obj_Groups As New ThongKeBieuMauGroups_BLL
@@ -250,7 +251,7 @@ Public Class ThongKeSoLieu_BLL
         sDate = CDate(sDate)
         Dim strMonth, strDay, strYear, strDate As String
         strMonth = IIf(FormatNumber(Month(CDate(sDate)), 0, -1, Microsoft.VisualBasic.TriState.UseDefault, Microsoft.VisualBasic.TriState.UseDefault).ToString.Length = 1, "0" & Month(CDate(sDate)), FormatNumber(Month(CDate(sDate)), 0, -1, Microsoft.VisualBasic.TriState.UseDefault, Microsoft.VisualBasic.TriState.UseDefault))
-        strDay = IIf(FormatNumber(Day(CDate(sDate)), 0, -1, Microsoft.VisualBasic.TriState.UseDefault, Microsoft.VisualBasic.TriState.UseDefault).ToString.Length = 1, "0" & FormatNumber(Day(CDate(sDate)), 0, -1, Microsoft.VisualBasic.TriState.UseDefault, Microsoft.VisualBasic.TriState.UseDefault), FormatNumber(Day(CDate(sDate)), 0, -1, Microsoft.VisualBasic.TriState.UseDefault, Microsoft.VisualBasic.TriState.UseDefault))
+        strDay = IIf(FormatNumber(DateAndTime.Day(CDate(sDate)), 0, -1, Microsoft.VisualBasic.TriState.UseDefault, Microsoft.VisualBasic.TriState.UseDefault).ToString.Length = 1, "0" & FormatNumber(DateAndTime.Day(CDate(sDate)), 0, -1, Microsoft.VisualBasic.TriState.UseDefault, Microsoft.VisualBasic.TriState.UseDefault), FormatNumber(DateAndTime.Day(CDate(sDate)), 0, -1, Microsoft.VisualBasic.TriState.UseDefault, Microsoft.VisualBasic.TriState.UseDefault))
         strYear = Year(CDate(sDate))
         strDate = strDay & "/" & strMonth & "/" & strYear
         If DbType = 1 Then

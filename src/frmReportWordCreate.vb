@@ -5,7 +5,7 @@ Public Class frmReportWordCreate
     ''' <summary>
     ''' The fields must be set before the form is shown, because the Load handler reads them.
     ''' </summary>
-    Public Sub ShowDialog(ByVal ReportGroup As Integer, ByVal ReportName As String, ByVal ReportID As String)
+    Public Overloads Sub ShowDialog(ByVal ReportGroup As Integer, ByVal ReportName As String, ByVal ReportID As String)
         mReportName = ReportName
         mReportGroup = ReportGroup
         mReportID = ReportID

@@ -78,6 +78,7 @@ Public Class frmReportWordList
             If objTemp.Tag = "1" Then
                 Dim objList As New Reports
                 Me.grdViewBaoCao.DataSource = objList.Load_Report_List().DefaultView
+                cmbID_nhom_bao_cao_SelectedIndexChanged(Nothing, Nothing)
             End If
         Catch ex As Exception
             Call Thongbao(ex.Message, MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)
@@ -95,6 +96,8 @@ Public Class frmReportWordList
                 If objTemp.Tag = "1" Then
                     Dim objList As New Reports
                     Me.grdViewBaoCao.DataSource = objList.Load_Report_List().DefaultView
+                    cmbID_nhom_bao_cao_SelectedIndexChanged(Nothing, Nothing)
+                cmbID_nhom_bao_cao_SelectedIndexChanged(Nothing, Nothing)
                 End If
             Else
                 Thongbao("Không có báo cáo nào để sửa !", MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)
@@ -112,6 +115,7 @@ Public Class frmReportWordList
                     Dim objReport As New Reports
                     objReport.Delete_BaoCaoFileWord(InterviewID)
                     Me.grdViewBaoCao.DataSource = objReport.Load_Report_List().DefaultView
+                    cmbID_nhom_bao_cao_SelectedIndexChanged(Nothing, Nothing)
                     Thongbao("Đã xóa báo cáo thành công !", MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)
                 End If
             Else

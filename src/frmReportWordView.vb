@@ -14,7 +14,7 @@ Public Class frmReportWordView
     ''' Stores the caller's context in fields before the form opens, because the Load event and
     ''' later handlers read them.
     ''' </summary>
-    Public Sub ShowDialog(ByVal FieldGroup As Integer, ByVal drDataReport As DataRow, ByVal RowID As Integer, ByVal UserName As String)
+    Public Overloads Sub ShowDialog(ByVal FieldGroup As Integer, ByVal drDataReport As DataRow, ByVal RowID As Integer, ByVal UserName As String)
         mdrDataReport = drDataReport
         mFieldGroup = FieldGroup
         mUserName = UserName
@@ -174,6 +174,17 @@ Public Class frmReportWordView
     Private Sub cmdAddReport_Click(sender As System.Object, e As System.EventArgs) Handles cmdAddReport.Click
         Dim frm As New frmReportWordCreate
         frm.ShowDialog()
+    End Sub
+
+    Private Sub cmdViewData_Click(sender As System.Object, e As System.EventArgs) Handles cmdViewData.Click
+        Try
+            If Not mdrDataReport Is Nothing Then
+                Dim ObjReport As New Reports
+                ObjReport.View_Report(mdrDataReport, Me.richEditControl.Document)
+            End If
+        Catch ex As Exception
+            Call Thongbao(ex.Message, MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)
+        End Try
     End Sub
 
     Private Sub cmdClose_Click(sender As System.Object, e As System.EventArgs) Handles cmdClose.Click

@@ -2,7 +2,7 @@ Imports System.Data.Odbc
 Imports DevExpress.Utils.Menu
 Imports C1.Win.C1FlexGrid
 Imports System.IO
-Module mdlCommon
+Public Module mdlCommon
 #Region "Constant varible"
     'gID_phong_ban_list = "0"' list phong ban dung de tim kiem nhan vien
     Public gID_phong_ban_list As String = "0"
@@ -945,5 +945,49 @@ Module mdlCommon
     End Function
 
 #End Region
+
+    ''' <summary>
+    ''' The project's message box: modal, titled, with the buttons, icon and default button of Style
+    ''' and its text aligned as Align says. Returns the button pressed; closing the box gives Cancel.
+    ''' </summary>
+    Public Function Thongbao(ByVal Message As String, ByVal Style As MsgBoxStyle, ByVal Title As String, ByVal Align As ContentAlignment) As MsgBoxResult
+        Dim Buttons() As MsgBoxResult
+        Select Case Style And 7
+            Case MsgBoxStyle.OkCancel : Buttons = {MsgBoxResult.Ok, MsgBoxResult.Cancel}
+            Case MsgBoxStyle.AbortRetryIgnore : Buttons = {MsgBoxResult.Abort, MsgBoxResult.Retry, MsgBoxResult.Ignore}
+            Case MsgBoxStyle.YesNoCancel : Buttons = {MsgBoxResult.Yes, MsgBoxResult.No, MsgBoxResult.Cancel}
+            Case MsgBoxStyle.YesNo : Buttons = {MsgBoxResult.Yes, MsgBoxResult.No}
+            Case MsgBoxStyle.RetryCancel : Buttons = {MsgBoxResult.Retry, MsgBoxResult.Cancel}
+            Case Else : Buttons = {MsgBoxResult.Ok}
+        End Select
+        Dim Captions As New Dictionary(Of MsgBoxResult, String) From {{MsgBoxResult.Ok, "Đồng ý"}, {MsgBoxResult.Cancel, "Hủy"}, {MsgBoxResult.Abort, "Dừng"},
+            {MsgBoxResult.Retry, "Thử lại"}, {MsgBoxResult.Ignore, "Bỏ qua"}, {MsgBoxResult.Yes, "Có"}, {MsgBoxResult.No, "Không"}}
+        Dim Icons As New Dictionary(Of Integer, Icon) From {{MsgBoxStyle.Critical, SystemIcons.Hand}, {MsgBoxStyle.Question, SystemIcons.Question},
+            {MsgBoxStyle.Exclamation, SystemIcons.Exclamation}, {MsgBoxStyle.Information, SystemIcons.Information}}
+        Using frm As New Form
+            frm.Text = Title
+            frm.FormBorderStyle = FormBorderStyle.FixedDialog
+            frm.MinimizeBox = False
+            frm.MaximizeBox = False
+            frm.ShowInTaskbar = False
+            frm.StartPosition = FormStartPosition.CenterScreen
+            frm.Font = New Font("Arial", 10)
+            Dim TextSize As Size = TextRenderer.MeasureText(Message, frm.Font, New Size(400, 0), TextFormatFlags.WordBreak)
+            Dim lblMessage As New Label With {.Text = Message, .TextAlign = Align, .Location = New Point(60, 15),
+                .Size = New Size(Math.Max(TextSize.Width, 260) + 10, Math.Max(TextSize.Height, 32) + 10)}
+            frm.ClientSize = New Size(lblMessage.Right + 15, lblMessage.Bottom + 55)
+            frm.Controls.Add(lblMessage)
+            If Icons.ContainsKey(Style And &H70) Then frm.Controls.Add(New PictureBox With {.Image = Icons(Style And &H70).ToBitmap, .Location = New Point(15, 15), .Size = New Size(32, 32)})
+            For i As Integer = 0 To Buttons.Length - 1
+                Dim cmd As New Button With {.Name = Buttons(i).ToString, .Text = Captions(Buttons(i)), .DialogResult = Buttons(i), .Size = New Size(85, 28)}
+                cmd.Location = New Point(frm.ClientSize.Width - (Buttons.Length - i) * 95, frm.ClientSize.Height - 40)
+                frm.Controls.Add(cmd)
+                If i = (Style And &H300) \ &H100 Then frm.AcceptButton = cmd
+                If Buttons(i) = MsgBoxResult.Cancel Or Buttons(i) = MsgBoxResult.No Then frm.CancelButton = cmd
+            Next
+            If frm.AcceptButton Is Nothing Then frm.AcceptButton = frm.Controls(Buttons(0).ToString)
+            Return frm.ShowDialog()
+        End Using
+    End Function
 
 End Module

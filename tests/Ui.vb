@@ -1,0 +1,147 @@
+''' <summary>
+''' Drives the screens as a user does: steps queued here run one after another from a timer, each
+''' once what it needs is on screen, so they also answer the modal boxes and dialogs that a click opens.
+''' </summary>
+Public Class Ui
+    Private Class UiStep
+        Public Name As String
+        Public Ready As Func(Of Boolean)
+        Public Act As Action
+    End Class
+
+    Private ReadOnly Steps As New Queue(Of UiStep)
+    ''' <summary>
+    ''' The text of every message box answered, in order.
+    ''' </summary>
+    Public ReadOnly Messages As New List(Of String)
+
+    Public Sub Add(ByVal name As String, ByVal ready As Func(Of Boolean), ByVal act As Action)
+        Steps.Enqueue(New UiStep With {.Name = name, .Ready = ready, .Act = act})
+    End Sub
+
+    Public Shared Function Top(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().LastOrDefault(Function(f) f.Visible)
+    End Function
+
+    ''' <summary>
+    ''' Acts on the newest visible form of type T once it is shown.
+    ''' </summary>
+    Public Sub OnForm(Of T As Form)(ByVal act As Action(Of T))
+        Add("form " & GetType(T).Name, Function() Top(Of T)() IsNot Nothing, Sub() act(Top(Of T)()))
+    End Sub
+
+    Private Shared Function MessageBox(ByVal answer As MsgBoxResult) As Form
+        Return Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.Controls.ContainsKey(answer.ToString) AndAlso TypeOf f.Controls(answer.ToString) Is Button)
+    End Function
+
+    ''' <summary>
+    ''' Answers the next Thongbao box with the button of that result.
+    ''' </summary>
+    Public Sub Answer(ByVal answer As MsgBoxResult)
+        Add("answer " & answer.ToString, Function() MessageBox(answer) IsNot Nothing,
+            Sub()
+                Dim box As Form = MessageBox(answer)
+                Messages.Add(box.Controls.OfType(Of Label)().First().Text)
+                CType(box.Controls(answer.ToString), Button).PerformClick()
+            End Sub)
+    End Sub
+
+    Private Shared Function Dialog(ByVal ParamArray buttons() As String) As Form
+        Return Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.Controls.OfType(Of Button)().Any(Function(b) buttons.Contains(b.Text)) AndAlso f.GetType().Name = "DialogForm")
+    End Function
+
+    ''' <summary>
+    ''' Types the file names into the open or save dialog and presses its button.
+    ''' </summary>
+    Public Sub ChooseFiles(ByVal ParamArray files() As String)
+        Add("file dialog", Function() Dialog("Open", "Save") IsNot Nothing,
+            Sub()
+                Dim dlg As Form = Dialog("Open", "Save")
+                dlg.Controls.OfType(Of ComboBox)().Where(Function(c) c.GetType() Is GetType(ComboBox)).OrderBy(Function(c) c.Top).First().Text = If(files.Length = 1, files(0), """" & String.Join(""" """, files) & """")
+                dlg.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Picks the folder in the folder dialog: it is made the desktop, the dialog's root, and chosen.
+    ''' </summary>
+    Public Sub ChooseFolder(ByVal folder As String)
+        Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", folder)
+        Add("folder dialog", Function() Dialog("Make New Folder") IsNot Nothing,
+            Sub()
+                Dim dlg As Form = Dialog("Make New Folder")
+                Dim tree As TreeView = dlg.Controls.OfType(Of TreeView)().First()
+                tree.SelectedNode = tree.Nodes(0)
+                dlg.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Runs what the user does while the timer plays the queued steps, then waits for all of them.
+    ''' </summary>
+    Public Sub Run(ByVal userAction As Action)
+        Dim timer As New Timer With {.Interval = 50}
+        Dim failure As Exception = Nothing
+        ' Mono skips a timer's Tick while its handler runs, so each step acts from a timer of its
+        ' own: a step that opens a modal box then leaves the queue free for the steps that answer it.
+        AddHandler timer.Tick, Sub()
+                                   If Steps.Count = 0 OrElse Not Steps.Peek().Ready() Then Return
+                                   Dim act As Action = Steps.Dequeue().Act
+                                   Dim once As New Timer With {.Interval = 1}
+                                   AddHandler once.Tick, Sub()
+                                                             once.Stop()
+                                                             Try
+                                                                 act()
+                                                             Catch ex As Exception
+                                                                 ' A failed step ends the run: its modal windows are closed.
+                                                                 If failure Is Nothing Then failure = ex
+                                                                 Steps.Clear()
+                                                                 For Each f As Form In Application.OpenForms.Cast(Of Form)().Reverse().ToList()
+                                                                     If f.Modal Then f.Close()
+                                                                 Next
+                                                             End Try
+                                                         End Sub
+                                   once.Start()
+                               End Sub
+        timer.Start()
+        Try
+            userAction()
+            If failure IsNot Nothing Then Throw New Exception("UI step failed", failure)
+            Dim until As DateTime = DateTime.Now.AddSeconds(20)
+            While Steps.Count > 0 AndAlso DateTime.Now < until
+                Application.DoEvents()
+                Threading.Thread.Sleep(10)
+            End While
+            If Steps.Count > 0 Then Throw New TimeoutException("UI step not reached: " & Steps.Peek().Name)
+        Finally
+            timer.Stop()
+            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                If f.Modal Then f.Close()
+            Next
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A control of the form found by name, or a button of its tool strips.
+    ''' </summary>
+    Public Shared Function Find(Of T)(ByVal root As Control, ByVal name As String) As T
+        Dim found() As Control = root.Controls.Find(name, True)
+        If found.Length > 0 Then Return CType(CObj(found(0)), T)
+        For Each strip As ToolStrip In root.Controls.Find("ToolStrip", True).OfType(Of ToolStrip)()
+            If strip.Items.ContainsKey(name) Then Return CType(CObj(strip.Items(name)), T)
+        Next
+        Throw New ArgumentException("No control " & name)
+    End Function
+
+    Public Shared Sub Click(ByVal root As Control, ByVal name As String)
+        Find(Of ToolStripButton)(root, name).PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Clicks a grid row, as the mouse does: the row becomes current and CellClick is raised.
+    ''' </summary>
+    Public Shared Sub ClickRow(ByVal grid As DataGridView, ByVal row As Integer)
+        grid.CurrentCell = grid.Rows(row).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(grid.CurrentCell.ColumnIndex, row)})
+    End Sub
+End Class
