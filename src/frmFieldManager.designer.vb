@@ -260,6 +260,7 @@ Partial Class frmFieldManager
         Me.Controls.Add(Me.ToolStrip)
         Me.Controls.Add(Me.TabControl1)
         Me.Font = New System.Drawing.Font("Arial", 10.0!)
+        Me.KeyPreview = True
         Me.Name = "frmFieldManager"
         Me.Text = "Quản lý trường thông tin"
         Me.ToolStrip.ResumeLayout(False)

@@ -232,7 +232,9 @@ Public Class frmFieldManager
             .DisplayMember = "Align1"
         End With
 
-        ' Clearing first keeps repeated group changes from stacking a second set of columns.
+        ' Clearing first keeps repeated group changes from stacking a second set of columns. Mono's
+        ' grid fails to clear its columns while a cell is current, so none is left current.
+        grdView.CurrentCell = Nothing
         grdView.Columns.Clear()
         With grdView.Columns
             .Add(chk)
@@ -335,6 +337,7 @@ Public Class frmFieldManager
             .HeaderCell.Style.Alignment = DataGridViewContentAlignment.TopCenter
         End With
 
+        grdView.CurrentCell = Nothing
         grdView.Columns.Clear()
         With grdView.Columns
             .Add(chk)

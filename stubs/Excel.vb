@@ -3,7 +3,8 @@
 ' range handed out with the formats set on it. When the application's Visible turns True it shows the
 ' workbooks the only way here: each sheet is written as a text file BookN_SheetName.txt in the current
 ' folder (a row a line, cells separated by tabs, then the merged ranges), and its path is printed on
-' standard output. CreateObject("Excel.Application") makes an ApplicationClass through its ProgId.
+' standard output. Cells show as Excel shows them: a leading apostrophe, which marks text, is not
+' shown, and a date takes the number format of its cell. CreateObject("Excel.Application") makes an ApplicationClass through its ProgId.
 Imports System.Runtime.InteropServices
 Imports System.Text
 
@@ -44,7 +45,7 @@ Namespace Global.Excel
                     For Each wb As _Workbook In Workbooks.Items
                         For Each ws As _Worksheet In wb.Worksheets.Items
                             Dim file As String = Path.Combine(Directory.GetCurrentDirectory(), "Book" & wb.Number & "_" & ws.Name & ".txt")
-                            IO.File.WriteAllText(file, ws.ToText(), Encoding.UTF8)
+                            IO.File.WriteAllText(file, ws.ToText())
                             Console.WriteLine(file)
                         Next
                     Next
@@ -113,6 +114,7 @@ Namespace Global.Excel
         Public ReadOnly Ranges As New List(Of Range)
         Public ReadOnly MergedRanges As New List(Of Range)
         Private ReadOnly mCells As New Dictionary(Of Point, Object)
+        Private ReadOnly mFormats As New Dictionary(Of Point, String)
 
         Friend Sub New(ByVal name As String)
             Me.Name = name
@@ -150,6 +152,21 @@ Namespace Global.Excel
             mCells(New Point(col, row)) = value
         End Sub
 
+        Friend Sub SetFormat(ByVal row As Integer, ByVal col As Integer, ByVal format As String)
+            mFormats(New Point(col, row)) = format
+        End Sub
+
+        ''' <summary>
+        ''' The cell as Excel shows it.
+        ''' </summary>
+        Public Function Text(ByVal row As Integer, ByVal col As Integer) As String
+            Dim value As Object = Cell(row, col), format As String = Nothing
+            mFormats.TryGetValue(New Point(col, row), format)
+            If TypeOf value Is DateTime AndAlso format IsNot Nothing Then Return CDate(value).ToString(format, Globalization.CultureInfo.InvariantCulture)
+            If TypeOf value Is String AndAlso CStr(value).StartsWith("'") Then Return CStr(value).Substring(1)
+            Return If(value, "").ToString()
+        End Function
+
         Friend Function ToText() As String
             Dim rows As Integer = 0, cols As Integer = 0
             For Each p As Point In mCells.Keys
@@ -159,7 +176,7 @@ Namespace Global.Excel
             For r As Integer = 1 To rows
                 Dim line As New List(Of String)
                 For c As Integer = 1 To cols
-                    line.Add(If(Cell(r, c), "").ToString())
+                    line.Add(Text(r, c))
                 Next
                 sb.AppendLine(String.Join(vbTab, line))
             Next
@@ -182,7 +199,6 @@ Namespace Global.Excel
         Public ReadOnly TopRow, LeftCol, BottomRow, RightCol As Integer
         Public ReadOnly Property Font As New Font
         Public ReadOnly Property Interior As New Interior
-        Public Property NumberFormat As Object
         Public Property WrapText As Object
         Public Property HorizontalAlignment As Object
         Public Property VerticalAlignment As Object
@@ -194,6 +210,22 @@ Namespace Global.Excel
             mSheet = sheet
             TopRow = top : LeftCol = left : BottomRow = bottom : RightCol = right
         End Sub
+
+        Private mNumberFormat As Object
+
+        Public Property NumberFormat As Object
+            Get
+                Return mNumberFormat
+            End Get
+            Set(ByVal value As Object)
+                mNumberFormat = value
+                For r As Integer = TopRow To BottomRow
+                    For c As Integer = LeftCol To RightCol
+                        mSheet.SetFormat(r, c, CStr(value))
+                    Next
+                Next
+            End Set
+        End Property
 
         Public ReadOnly Property Address As String
             Get

@@ -22,8 +22,8 @@ Public Class TemplateTests
     <Fact>
     Public Sub A_template_made_with_two_fields_is_listed_and_shown()
         Dim list As New frmReportWordList
-        Dim ui As New Ui, fields As String = "", shown As String = ""
-        ui.OnForm(Of frmReportWordCreate)(
+        Dim screen As New Ui, fields As String = "", shown As String = ""
+        screen.OnForm(Of frmReportWordCreate)(
             Sub(f)
                 Ui.Find(Of ComboBox)(f, "cmbID_nhom_truong").SelectedValue = 1
                 Dim lv As ListView = Ui.Find(Of ListView)(f, "lvFieldList")
@@ -40,17 +40,17 @@ Public Class TemplateTests
                 Ui.Click(f, "cmdSaveReport")
                 Ui.Click(f, "cmdClose")
             End Sub)
-        ui.Answer(MsgBoxResult.Ok)
-        ui.Answer(MsgBoxResult.Ok)
-        ui.Answer(MsgBoxResult.Ok)
-        ui.Run(Sub()
+        screen.Answer(MsgBoxResult.Ok)
+        screen.Answer(MsgBoxResult.Ok)
+        screen.Answer(MsgBoxResult.Ok)
+        screen.Run(Sub()
                    list.Show()
                    Ui.Click(list, "cmdAddReport")
                    Ui.ClickRow(Ui.Find(Of DataGridView)(list, "grdViewBaoCao"), 0)
                    shown = Editor(list).Text
                End Sub)
         Assert.Equal("Số hiệu,Họ và tên,Ngày sinh,Giới tính,Nơi sinh,Tuổi", fields)
-        Assert.Equal({"Đã thêm trường thành công !", "Đã thêm trường thành công !", "Đã bổ sung thêm mẫu báo cáo mới thành công !"}, ui.Messages)
+        Assert.Equal({"Đã thêm trường thành công !", "Đã thêm trường thành công !", "Đã bổ sung thêm mẫu báo cáo mới thành công !"}, screen.Messages)
         Assert.Equal("1", Ui.Find(Of Label)(list, "lblSo_bao_cao").Text)
         Assert.Equal("Giới thiệu ông/bà [Ho_ten], số hiệu [So_hieu].", shown)
         list.Close()
@@ -80,21 +80,21 @@ Public Class TemplateTests
     Public Sub Edit_replaces_the_template_and_Delete_removes_it_after_a_Yes()
         MakeTemplate("Lý lịch", 1, "Họ tên: [Ho_ten]")
         Dim list As New frmReportWordList
-        Dim ui As New Ui, loaded As String = ""
-        ui.OnForm(Of frmReportWordCreate)(
+        Dim screen As New Ui, loaded As String = ""
+        screen.OnForm(Of frmReportWordCreate)(
             Sub(f)
                 loaded = Ui.Find(Of TextBox)(f, "txtTen_bao_cao").Text & "|" & Editor(f).Text
                 Editor(f).Text = "Họ và tên: [Ho_ten]"
                 Ui.Click(f, "cmdSaveReport")
                 Ui.Click(f, "cmdClose")
             End Sub)
-        ui.Answer(MsgBoxResult.Ok)
-        ui.Answer(MsgBoxResult.No)
-        ui.Answer(MsgBoxResult.Yes)
-        ui.Answer(MsgBoxResult.Ok)
+        screen.Answer(MsgBoxResult.Ok)
+        screen.Answer(MsgBoxResult.No)
+        screen.Answer(MsgBoxResult.Yes)
+        screen.Answer(MsgBoxResult.Ok)
         Dim grid As DataGridView = Ui.Find(Of DataGridView)(list, "grdViewBaoCao")
         Dim afterEdit As String = "", afterNo As Integer
-        ui.Run(Sub()
+        screen.Run(Sub()
                    list.Show()
                    grid.CurrentCell = grid(0, 0)
                    Ui.Click(list, "cmdEditReport")
@@ -107,7 +107,7 @@ Public Class TemplateTests
         Assert.Equal("Lý lịch|Họ tên: [Ho_ten]", loaded)
         Assert.Equal("1|Họ và tên: [Ho_ten]", afterEdit)
         Assert.Equal(1, afterNo)
-        Assert.Equal({"Đã cập nhật mẫu báo cáo mới thành công !", "Chắc chắn bạn muốn xóa báo cáo này không ?", "Chắc chắn bạn muốn xóa báo cáo này không ?", "Đã xóa báo cáo thành công !"}, ui.Messages)
+        Assert.Equal({"Đã cập nhật mẫu báo cáo mới thành công !", "Chắc chắn bạn muốn xóa báo cáo này không ?", "Chắc chắn bạn muốn xóa báo cáo này không ?", "Đã xóa báo cáo thành công !"}, screen.Messages)
         Assert.Equal(0, grid.Rows.Count)
         Assert.Equal(0L, Scalar("SELECT COUNT(*) FROM htBaoCaoFileWord"))
         list.Close()
@@ -116,8 +116,8 @@ Public Class TemplateTests
     <Fact>
     Public Sub A_template_without_a_name_or_group_is_refused()
         Dim create As New frmReportWordCreate
-        Dim ui As New Ui
-        ui.OnForm(Of frmReportWordCreate)(
+        Dim screen As New Ui
+        screen.OnForm(Of frmReportWordCreate)(
             Sub(f)
                 Editor(f).Text = "Nội dung"
                 Ui.Find(Of ComboBox)(f, "cmbID_nhom_bao_cao").SelectedValue = 1
@@ -127,10 +127,10 @@ Public Class TemplateTests
                 Ui.Click(f, "cmdSaveReport")
                 Ui.Click(f, "cmdClose")
             End Sub)
-        ui.Answer(MsgBoxResult.Ok)
-        ui.Answer(MsgBoxResult.Ok)
-        ui.Run(Sub() create.ShowDialog())
-        Assert.Equal(2, ui.Messages.Where(Function(m) m = "Bạn phải nhập tên báo cáo và chọn nhóm báo cáo !").Count())
+        screen.Answer(MsgBoxResult.Ok)
+        screen.Answer(MsgBoxResult.Ok)
+        screen.Run(Sub() create.ShowDialog())
+        Assert.Equal(2, screen.Messages.Where(Function(m) m = "Bạn phải nhập tên báo cáo và chọn nhóm báo cáo !").Count())
         Assert.Null(create.Tag)
         Assert.Equal(0L, Scalar("SELECT COUNT(*) FROM htBaoCaoFileWord"))
     End Sub
@@ -139,8 +139,8 @@ Public Class TemplateTests
     Public Sub The_view_fills_a_template_with_a_staff_member_and_exports_prints_and_stores_it()
         MakeTemplate("Giấy xác nhận", 1, "Xác nhận [Ho_ten], sinh tại [Noi_sinh].")
         Dim doc As String = Path.Combine(Folder, "xacnhan.doc"), docx As String = Path.Combine(Folder, "xacnhan.docx")
-        Dim ui As New Ui, shown As String = "", refilled As String = "", listed As Integer
-        ui.OnForm(Of frmReportWordView)(
+        Dim screen As New Ui, shown As String = "", refilled As String = "", listed As Integer
+        screen.OnForm(Of frmReportWordView)(
             Sub(f)
                 Ui.ClickRow(Ui.Find(Of DataGridView)(f, "grdViewBaoCao"), 0)
                 shown = Editor(f).Text
@@ -155,15 +155,15 @@ Public Class TemplateTests
                 refilled = Editor(f).Text
                 Ui.Click(f, "cmdClose")
             End Sub)
-        ui.ChooseFiles(doc)
-        ui.ChooseFiles(docx)
-        ui.Answer(MsgBoxResult.Ok)
-        ui.OnForm(Of frmFileUploadDocument)(
+        screen.ChooseFiles(doc)
+        screen.ChooseFiles(docx)
+        screen.Answer(MsgBoxResult.Ok)
+        screen.OnForm(Of frmFileUploadDocument)(
             Sub(f)
                 listed = Ui.Find(Of DataGridView)(f, "grdViewFileUpload").Rows.Count
                 f.Close()
             End Sub)
-        ui.Run(Sub() Call New frmReportWordView().ShowDialog(0, StaffRow(2), 0, "tester"))
+        screen.Run(Sub() Call New frmReportWordView().ShowDialog(0, StaffRow(2), 0, "tester"))
 
         Assert.Equal("Xác nhận Trần Thị Bình, sinh tại Hải Phòng.", shown)
         Assert.Equal("Số hiệu: CB002", refilled)
@@ -200,15 +200,15 @@ Public Class TemplateTests
 
     <Fact>
     Public Sub Thongbao_shows_the_buttons_icon_and_alignment_of_its_style_and_returns_the_button_pressed()
-        Dim ui As New Ui, buttons As String = "", layout As String = "", result As MsgBoxResult
-        ui.Add("box", Function() Ui.Top(Of Form)() IsNot Nothing AndAlso Ui.Top(Of Form)().Text = "Hỏi",
+        Dim screen As New Ui, buttons As String = "", layout As String = "", result As MsgBoxResult
+        screen.Add("box", Function() Ui.Top(Of Form)() IsNot Nothing AndAlso Ui.Top(Of Form)().Text = "Hỏi",
                Sub()
                    Dim box As Form = Ui.Top(Of Form)()
                    buttons = String.Join(",", box.Controls.OfType(Of Button).Select(Function(b) b.Text))
                    layout = box.Controls.OfType(Of Label).First().TextAlign.ToString & "|" & CType(box.AcceptButton, Button).Name & "|" & box.Controls.OfType(Of PictureBox).Count()
                    CType(box.Controls("No"), Button).PerformClick()
                End Sub)
-        ui.Run(Sub() result = Thongbao("Xóa?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, "Hỏi", ContentAlignment.TopLeft))
+        screen.Run(Sub() result = Thongbao("Xóa?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, "Hỏi", ContentAlignment.TopLeft))
         Assert.Equal("Có,Không", buttons)
         Assert.Equal("TopLeft|No|1", layout)
         Assert.Equal(MsgBoxResult.No, result)

@@ -80,7 +80,7 @@ Public Class Ui
     ''' Runs what the user does while the timer plays the queued steps, then waits for all of them.
     ''' </summary>
     Public Sub Run(ByVal userAction As Action)
-        Dim timer As New Timer With {.Interval = 50}
+        Dim timer As New Timer With {.Interval = 10}
         Dim failure As Exception = Nothing
         ' Mono skips a timer's Tick while its handler runs, so each step acts from a timer of its
         ' own: a step that opens a modal box then leaves the queue free for the steps that answer it.
@@ -135,6 +135,16 @@ Public Class Ui
 
     Public Shared Sub Click(ByVal root As Control, ByVal name As String)
         Find(Of ToolStripButton)(root, name).PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Presses a key in the control as the keyboard does: its key-down message goes through the
+    ''' control's key handling, so a form with KeyPreview sees it first. (SendKeys reaches nothing here.)
+    ''' </summary>
+    Public Shared Sub PressKey(ByVal target As Control, ByVal key As Keys)
+        target.Focus()
+        Dim keyDown As Message = Message.Create(target.Handle, &H100, New IntPtr(key), IntPtr.Zero)
+        GetType(Control).GetMethod("ProcessKeyMessage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {keyDown})
     End Sub
 
     ''' <summary>
