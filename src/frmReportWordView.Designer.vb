@@ -205,6 +205,7 @@ Partial Class frmReportWordView
         Me.grdViewBaoCao.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.ReportName})
         Me.grdViewBaoCao.Location = New System.Drawing.Point(0, 58)
         Me.grdViewBaoCao.Name = "grdViewBaoCao"
+        Me.grdViewBaoCao.ReadOnly = True
         Me.grdViewBaoCao.RowHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.[Single]
         DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle2.BackColor = System.Drawing.Color.Red

@@ -152,6 +152,8 @@ Public Class Ui
     ''' </summary>
     Public Shared Sub ClickRow(ByVal grid As DataGridView, ByVal row As Integer)
         grid.CurrentCell = grid.Rows(row).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
+        ' A cell being edited has an editor over it, which takes the click instead of the grid.
+        If grid.IsCurrentCellInEditMode Then Throw New InvalidOperationException("The click goes to the cell's editor, not to the grid.")
         GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(grid.CurrentCell.ColumnIndex, row)})
     End Sub
 End Class
