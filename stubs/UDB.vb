@@ -13,6 +13,10 @@ Namespace Global.GarviLin.Machine
     Public NotInheritable Class UDB
         Private Shared mConnString As String = ""
 
+        ''' <summary>
+        ''' Mono.Data.Sqlite finds such functions itself only in assemblies loaded before its first
+        ''' connection, which a host's own connection may open first.
+        ''' </summary>
         Shared Sub New()
             SqliteFunction.RegisterFunction(GetType(SqlUpper))
         End Sub
