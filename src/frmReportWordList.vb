@@ -97,7 +97,6 @@ Public Class frmReportWordList
                     Dim objList As New Reports
                     Me.grdViewBaoCao.DataSource = objList.Load_Report_List().DefaultView
                     cmbID_nhom_bao_cao_SelectedIndexChanged(Nothing, Nothing)
-                cmbID_nhom_bao_cao_SelectedIndexChanged(Nothing, Nothing)
                 End If
             Else
                 Thongbao("Không có báo cáo nào để sửa !", MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)

@@ -19,8 +19,22 @@ Public Class TemplateTests
         Call New Reports().Insert_Report(name, file, group)
     End Sub
 
+    ''' <summary>
+    ''' A .docx as Word writes one: the text of a paragraph may be split into runs.
+    ''' </summary>
+    Private Function WordFile(ByVal ParamArray paragraphs()() As String) As String
+        Dim file As String = Path.Combine(Folder, "gioi_thieu.docx")
+        Using zip As ZipArchive = ZipFile.Open(file, ZipArchiveMode.Create), w As New StreamWriter(zip.CreateEntry("word/document.xml").Open())
+            w.Write("<w:document xmlns:w=""http://schemas.openxmlformats.org/wordprocessingml/2006/main""><w:body>" &
+                    String.Concat(paragraphs.Select(Function(p) "<w:p><w:pPr/>" & String.Concat(p.Select(Function(r) "<w:r><w:rPr><w:b/></w:rPr><w:t xml:space=""preserve"">" & r & "</w:t></w:r>")) & "</w:p>")) &
+                    "<w:sectPr/></w:body></w:document>")
+        End Using
+        Return file
+    End Function
+
     <Fact>
-    Public Sub A_template_made_with_two_fields_is_listed_and_shown()
+    Public Sub A_template_made_from_a_Word_file_with_two_fields_is_listed_and_shown()
+        Dim word As String = WordFile({"GIẤY GIỚI THIỆU"}, {"Giới thiệu ", "ông/bà , số hiệu ."})
         Dim list As New frmReportWordList
         Dim screen As New Ui, fields As String = "", shown As String = ""
         screen.OnForm(Of frmReportWordCreate)(
@@ -30,8 +44,8 @@ Public Class TemplateTests
                 fields = String.Join(",", lv.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
                 Ui.Find(Of TextBox)(f, "txtTen_bao_cao").Text = "Giấy giới thiệu"
                 Ui.Find(Of ComboBox)(f, "cmbID_nhom_bao_cao").SelectedValue = 1
-                Editor(f).Text = "Giới thiệu ông/bà , số hiệu ."
-                Editor(f).SelectionStart = 18
+                Ui.Click(f, "cmdFileReport")
+                Editor(f).SelectionStart = Editor(f).Text.IndexOf(",")
                 lv.FocusedItem = lv.Items("Ho_ten")
                 Ui.Click(f, "cmdAddField")
                 Editor(f).SelectionStart = Editor(f).Text.Length - 1
@@ -40,6 +54,7 @@ Public Class TemplateTests
                 Ui.Click(f, "cmdSaveReport")
                 Ui.Click(f, "cmdClose")
             End Sub)
+        screen.ChooseFiles(word)
         screen.Answer(MsgBoxResult.Ok)
         screen.Answer(MsgBoxResult.Ok)
         screen.Answer(MsgBoxResult.Ok)
@@ -52,7 +67,7 @@ Public Class TemplateTests
         Assert.Equal("Số hiệu,Họ và tên,Ngày sinh,Giới tính,Nơi sinh,Tuổi", fields)
         Assert.Equal({"Đã thêm trường thành công !", "Đã thêm trường thành công !", "Đã bổ sung thêm mẫu báo cáo mới thành công !"}, screen.Messages)
         Assert.Equal("1", Ui.Find(Of Label)(list, "lblSo_bao_cao").Text)
-        Assert.Equal("Giới thiệu ông/bà [Ho_ten], số hiệu [So_hieu].", shown)
+        Assert.Equal("GIẤY GIỚI THIỆU" & vbCrLf & "Giới thiệu ông/bà [Ho_ten], số hiệu [So_hieu].", shown)
         list.Close()
     End Sub
 
