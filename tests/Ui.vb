@@ -31,7 +31,7 @@ Public Class Ui
     End Sub
 
     Private Shared Function MessageBox(ByVal answer As MsgBoxResult) As Form
-        Return Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.Controls.ContainsKey(answer.ToString) AndAlso TypeOf f.Controls(answer.ToString) Is Button)
+        Return Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.DialogResult = DialogResult.None AndAlso f.Controls.ContainsKey(answer.ToString) AndAlso TypeOf f.Controls(answer.ToString) Is Button)
     End Function
 
     ''' <summary>
@@ -82,42 +82,52 @@ Public Class Ui
     Public Sub Run(ByVal userAction As Action)
         Dim timer As New Timer With {.Interval = 10}
         Dim failure As Exception = Nothing
+        ' True from a step's dequeue until it begins to act: the next step waits for it.
+        Dim pending As Boolean = False
+        Dim deadline As DateTime = DateTime.Now.AddSeconds(20)
+        Dim closeModals As Action = Sub()
+                                        For Each f As Form In Application.OpenForms.Cast(Of Form)().Reverse().ToList()
+                                            If f.Modal Then f.Close()
+                                        Next
+                                    End Sub
         ' Mono skips a timer's Tick while its handler runs, so each step acts from a timer of its
         ' own: a step that opens a modal box then leaves the queue free for the steps that answer it.
         AddHandler timer.Tick, Sub()
-                                   If Steps.Count = 0 OrElse Not Steps.Peek().Ready() Then Return
-                                   Dim act As Action = Steps.Dequeue().Act
-                                   Dim once As New Timer With {.Interval = 1}
-                                   AddHandler once.Tick, Sub()
-                                                             once.Stop()
-                                                             Try
-                                                                 act()
-                                                             Catch ex As Exception
-                                                                 ' A failed step ends the run: its modal windows are closed.
-                                                                 If failure Is Nothing Then failure = ex
-                                                                 Steps.Clear()
-                                                                 For Each f As Form In Application.OpenForms.Cast(Of Form)().Reverse().ToList()
-                                                                     If f.Modal Then f.Close()
-                                                                 Next
-                                                             End Try
-                                                         End Sub
-                                   once.Start()
+                                   If failure Is Nothing AndAlso Not pending AndAlso Steps.Count > 0 AndAlso Steps.Peek().Ready() Then
+                                       Dim [step] As UiStep = Steps.Dequeue()
+                                       pending = True
+                                       deadline = DateTime.Now.AddSeconds(20)
+                                       Dim once As New Timer With {.Interval = 1}
+                                       AddHandler once.Tick, Sub()
+                                                                 once.Stop()
+                                                                 pending = False
+                                                                 Try
+                                                                     [step].Act()
+                                                                 Catch ex As Exception
+                                                                     If failure Is Nothing Then failure = New Exception("UI step failed: " & [step].Name, ex)
+                                                                 End Try
+                                                             End Sub
+                                       once.Start()
+                                   ElseIf failure Is Nothing AndAlso DateTime.Now > deadline AndAlso (Steps.Count > 0 OrElse Application.OpenForms.Cast(Of Form)().Any(Function(f) f.Modal)) Then
+                                       failure = New TimeoutException("UI step not reached: " & If(Steps.Count > 0, Steps.Peek().Name, "a modal window left open"))
+                                   End If
+                                   ' After a failure no step is taken, and every modal window, also one that opens later, is closed.
+                                   If failure IsNot Nothing Then
+                                       Steps.Clear()
+                                       closeModals()
+                                   End If
                                End Sub
         timer.Start()
         Try
             userAction()
-            If failure IsNot Nothing Then Throw New Exception("UI step failed", failure)
-            Dim until As DateTime = DateTime.Now.AddSeconds(20)
-            While Steps.Count > 0 AndAlso DateTime.Now < until
+            While failure Is Nothing AndAlso (Steps.Count > 0 OrElse pending)
                 Application.DoEvents()
                 Threading.Thread.Sleep(10)
             End While
-            If Steps.Count > 0 Then Throw New TimeoutException("UI step not reached: " & Steps.Peek().Name)
+            If failure IsNot Nothing Then Throw failure
         Finally
             timer.Stop()
-            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                If f.Modal Then f.Close()
-            Next
+            closeModals()
         End Try
     End Sub
 
@@ -156,4 +166,5 @@ Public Class Ui
         If grid.IsCurrentCellInEditMode Then Throw New InvalidOperationException("The click goes to the cell's editor, not to the grid.")
         GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(grid.CurrentCell.ColumnIndex, row)})
     End Sub
+
 End Class
