@@ -451,6 +451,9 @@ Public Class frmFieldManager
 
     Private Sub cmdSaveField_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSaveField.Click
         Try
+            ' The tool strip's buttons take no focus, so a cell still being edited is ended first
+            ' and its value reaches the bound row read below.
+            If TabControl1.SelectedIndex = 0 Then grdViewTruongHienThi.EndEdit() Else grdViewTruongTimKiem.EndEdit()
             ' Only rows visible in the view are handled. A row with an empty FieldName is deleted;
             ' every other row is written back.
             If TabControl1.SelectedIndex = 0 Then
@@ -550,6 +553,8 @@ Public Class frmFieldManager
 
     Private Sub cmdDeleteField_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDeleteField.Click
         Try
+            ' As in Save, a tick still being edited is ended first.
+            If TabControl1.SelectedIndex = 0 Then grdViewTruongHienThi.EndEdit() Else grdViewTruongTimKiem.EndEdit()
             If TabControl1.SelectedIndex = 0 Then
                 If Thongbao("Chắc chắn bạn muốn xóa các trường đã chọn không?", MsgBoxStyle.YesNo Or MsgBoxStyle.Critical, "Thông báo", ContentAlignment.MiddleCenter) = MsgBoxResult.Yes Then
                     Dim clsTruong As New HienThiTruong_BLL

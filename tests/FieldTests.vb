@@ -19,7 +19,7 @@ Public Class FieldTests
                        Ui.Click(fields, "cmdAddField")
                        Dim grid As DataGridView = Ui.Find(Of DataGridView)(fields, "grdViewTruongHienThi")
                        added = Rows(grid, 2, 1)
-                       grid.Rows(0).Cells(3).Value = "Tên phòng ban"
+                       Ui.TypeInCell(grid, 0, 3, "Tên phòng ban")
                        Ui.Click(fields, "cmdSaveField")
                        fields.Close()
 
@@ -30,8 +30,8 @@ Public Class FieldTests
                        grid = Ui.Find(Of DataGridView)(fields, "grdViewTruongHienThi")
                        kept = Rows(grid, 3)
                        group.SelectedValue = 1
-                       grid.Rows(1).Cells(0).Value = 1
-                       grid.Rows(4).Cells(0).Value = 1
+                       Ui.ClickCell(grid, 1, 0)
+                       Ui.ClickCell(grid, 4, 0)
                        Ui.Click(fields, "cmdDeleteField")
                        afterDelete = Rows(grid, 2)
                        fields.Close()
@@ -62,7 +62,7 @@ Public Class FieldTests
                        ticked = String.Join(",", CType(grid.DataSource, DataView).Table.Rows.Cast(Of DataRow).Where(Function(r) CBool(r("Chon"))).Select(Function(r) r("FieldID")))
                        Dim sex As DataGridViewRow = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(2).Value = "ID_gioi_tinh")
                        sex.Cells(3).Value = "Giới tính"
-                       sex.Cells(5).Value = "hrGioiTinh"
+                       Ui.TypeInCell(grid, sex.Index, 5, "hrGioiTinh")
                        Ui.Click(fields, "cmdSaveField")
                        Ui.PressKey(group, Keys.Delete)
                        cleared = group.SelectedIndex

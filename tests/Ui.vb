@@ -167,4 +167,23 @@ Public Class Ui
         GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(grid.CurrentCell.ColumnIndex, row)})
     End Sub
 
+    ''' <summary>
+    ''' Types the text into the cell's editor, as the keyboard does, and leaves the cell in edit mode.
+    ''' </summary>
+    Public Shared Sub TypeInCell(ByVal grid As DataGridView, ByVal row As Integer, ByVal column As Integer, ByVal text As String)
+        grid.CurrentCell = grid.Rows(row).Cells(column)
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = text
+    End Sub
+
+    ''' <summary>
+    ''' Clicks the middle of a cell with the left mouse button: the grid's own mouse handling acts.
+    ''' </summary>
+    Public Shared Sub ClickCell(ByVal grid As DataGridView, ByVal row As Integer, ByVal column As Integer)
+        Dim cell As Rectangle = grid.GetCellDisplayRectangle(column, row, False)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2, 0)
+        For Each name As String In {"OnMouseDown", "OnMouseClick", "OnMouseUp"}
+            GetType(DataGridView).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {e})
+        Next
+    End Sub
 End Class
