@@ -32,7 +32,7 @@ Module Program
                 Next
             Case "excel" : ExportStatistic(Statistic(args))
             Case Else
-                Console.Error.WriteLine("usage: Example.exe templates | view ID_can_bo | fields | fieldtree | files ID_can_bo | statforms | stats ID [FieldID Operator Value] | excel ID")
+                Console.Error.WriteLine("usage: Example.exe templates | view ID_can_bo | fields | fieldtree | files ID_can_bo | statforms | stats ID [FieldID Operator Value [Value2]] | excel ID")
                 Environment.Exit(2)
         End Select
     End Sub
@@ -50,11 +50,12 @@ Module Program
     End Function
 
     ''' <summary>
-    ''' stats ID [search field ID, operator, value]: the form and its groupings, with one condition.
+    ''' stats ID [search field ID, operator, value [second value]]: the form and its groupings, with
+    ''' one condition (the second value is BETWEEN's upper bound).
     ''' </summary>
     Private Function Statistic(ByVal args() As String) As ThongKeSoLieu_BLL
         Dim tk As New ThongKeSoLieu_BLL(CInt(args(1)))
-        If args.Length >= 5 Then tk.AddFieldSearch(CInt(args(2)), args(3), "", args(4), "")
+        If args.Length >= 5 Then tk.AddFieldSearch(CInt(args(2)), args(3), "", args(4), If(args.Length >= 6, args(5), ""))
         Return tk
     End Function
 

@@ -3,8 +3,9 @@
 ' Body) that the schema script fills; a call runs its body with the SqlParameters' names and values.
 ' The T-SQL that the library's own SQL uses is turned into SQLite's: the N'...' prefix is dropped,
 ' DATALENGTH(x) becomes length(x) (the byte count of a BLOB), and FILESTREAM's x.PathName() is
-' answered with where the data is kept: the database file's path. UPPER folds all letters, as SQL
-' Server's does, not only ASCII ones.
+' answered with where the data is kept: the database file's path. A 'dd/MM/yyyy' literal, which SQL
+' Server reads as a date, day first, becomes 'yyyy-MM-dd', the text SQLite's dates compare with.
+' UPPER folds all letters, as SQL Server's does, not only ASCII ones.
 Imports System.Data.SqlClient
 Imports System.Text.RegularExpressions
 Imports Mono.Data.Sqlite
@@ -90,7 +91,10 @@ Namespace Global.GarviLin.Machine
             For i As Integer = 0 To parts.Length - 1 Step 2
                 parts(i) = Regex.Replace(parts(i), "\bDATALENGTH\s*\(", "length(", RegexOptions.IgnoreCase)
                 parts(i) = Regex.Replace(parts(i), "\b\w+\.PathName\(\)", "'" & dbPath & "'", RegexOptions.IgnoreCase)
-                If i + 1 < parts.Length Then parts(i) = Regex.Replace(parts(i), "(?<![\w\]])N$", "", RegexOptions.IgnoreCase)
+                If i + 1 < parts.Length Then
+                    parts(i) = Regex.Replace(parts(i), "(?<![\w\]])N$", "", RegexOptions.IgnoreCase)
+                    parts(i + 1) = Regex.Replace(parts(i + 1), "^'(\d{2})/(\d{2})/(\d{4})'$", "'$3-$2-$1'")
+                End If
             Next
             Return String.Join("", parts)
         End Function

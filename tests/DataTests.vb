@@ -90,6 +90,14 @@ Public Class DataTests
         tk = New ThongKeSoLieu_BLL(1)
         tk.AddFieldSearch(3, "LIKE", "", "văn", "")
         Assert.Equal("||Tổng cộng|4|0|1|1|1|1", Line(tk.ThongKeSoLieu("").Rows(3)))
+        ' A date field's condition, on one date or BETWEEN two, as day/month/year.
+        Execute("INSERT INTO htTimKiemTruong (ID, FieldGroup, STT, FieldName, FieldID, FieldType, DTable, DFieldID, DFieldName, WTable) VALUES (5, 1, 5, 'Ngày sinh', 'Ngay_sinh', 2, '', '', '', 'v_hrHoSoChinh')")
+        tk = New ThongKeSoLieu_BLL(1)
+        tk.AddFieldSearch(5, "<", "", "01/01/" & (Today.Year - 40), "")
+        Assert.Equal({"1|1|Phòng Tổ chức|1||||1|", "2|2|Phòng Tài chính|1|1|||1|1", "3|3|Phòng Đào tạo||||||", "||Tổng cộng|2|1|0|0|2|1"}, tk.ThongKeSoLieu("").Rows.Cast(Of DataRow).Select(AddressOf Line))
+        tk = New ThongKeSoLieu_BLL(1)
+        tk.AddFieldSearch(5, "BETWEEN", "", "01/01/" & (Today.Year - 40), "01/01/" & (Today.Year - 30))
+        Assert.Equal("||Tổng cộng|1|1|0|2|0|0", Line(tk.ThongKeSoLieu("").Rows(3)))
     End Sub
 
     <Fact>
