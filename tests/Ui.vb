@@ -78,6 +78,7 @@ Public Class Ui
 
     ''' <summary>
     ''' Runs what the user does while the timer plays the queued steps, then waits for all of them.
+    ''' A step that fails, or 20 s with no step taken, fails the run and closes its modal windows.
     ''' </summary>
     Public Sub Run(ByVal userAction As Action)
         Dim timer As New Timer With {.Interval = 10}
