@@ -218,9 +218,10 @@ Public Class ExportToExcel
         Dim m1 As New frmTrangThai
         m1.Master_Max = fg.Rows.Count
         m1.Slave_Max = fg.Cols.Count
+        Dim xlsApp As Excel.ApplicationClass = Nothing
         Try
             ' assign excel variable
-            Dim xlsApp As New Excel.ApplicationClass
+            xlsApp = New Excel.ApplicationClass
             Dim xlsWB As Excel._Workbook
             xlsApp.Visible = False
             Dim rgVBA As Excel.Range
@@ -375,8 +376,9 @@ Public Class ExportToExcel
 
         Catch ex As Exception
             ' The progress window is closed on any failure, even when Hien_thi_tien_trinh is
-            ' off, and the error is rethrown to the caller.
+            ' off, Excel is shown with what was written, and the error is rethrown to the caller.
             m1.Close()
+            If xlsApp IsNot Nothing Then xlsApp.Visible = True
             Throw ex
         End Try
     End Sub
@@ -646,6 +648,8 @@ Public Class ExportToExcel
 
         Catch ex As Exception
             m1.Close()
+            ' Excel is not left running hidden: it is shown with what was written.
+            xlsApplication.Visible = True
             Throw ex
         End Try
     End Sub

@@ -7,8 +7,8 @@ Public Class HienThiTruong_BLL
     ''' <summary>
     ''' Adds a default text setting for each column of ViewName whose name has no "ID_" and that has
     ''' no setting yet in FieldGroup. STT is the last number already used. For example, STT 5 with
-    ''' three new columns gives 6, 7 and 8. Each insert is its own call, so a failure part-way keeps
-    ''' the rows already inserted.
+    ''' three new columns gives 6, 7 and 8, and 8 is returned. Each insert is its own call, so a
+    ''' failure part-way keeps the rows already inserted.
     ''' </summary>
     Public Function ThemTuDong_TimKiemTruong(ByVal ViewName As String, ByVal FieldGroup As Integer, ByVal STT As Integer) As Integer
         Try
@@ -38,6 +38,7 @@ Public Class HienThiTruong_BLL
                     End If
                 End If
             Next
+            Return STT
 
         Catch ex As Exception
             Throw ex
@@ -69,6 +70,18 @@ Public Class HienThiTruong_BLL
         Try
             Dim objHienThiTruong_DAL As New HienThiTruong_DAL
             Return objHienThiTruong_DAL.Delete_HienThiTruong(FieldID)
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Deletes the field of one group only; the overload above deletes FieldID in every group.
+    ''' </summary>
+    Public Function Delete_HienThiTruong(ByVal FieldID As String, ByVal FieldGroup As String) As Integer
+        Try
+            Dim objHienThiTruong_DAL As New HienThiTruong_DAL
+            Return objHienThiTruong_DAL.Delete_HienThiTruong(FieldID, FieldGroup)
         Catch ex As Exception
             Throw ex
         End Try

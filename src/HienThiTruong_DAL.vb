@@ -103,6 +103,18 @@ Public Class HienThiTruong_DAL
         End Try
     End Function
 
+    Public Function Delete_HienThiTruong(ByVal FieldID As String, ByVal FieldGroup As String) As Integer
+        Try
+            Dim arrParam(1) As SqlParameter
+            arrParam(0) = New SqlParameter("@FieldID", FieldID)
+            arrParam(1) = New SqlParameter("@FieldGroup", FieldGroup)
+
+            Return UDB.ExecuteSP("sp_htHienThiTruong_Delete_New", arrParam)
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Function
+
     Public Function CheckExist_HienThiTruong(ByVal FieldID As String, ByVal FieldGroup As String) As Boolean
         Try
             Dim arrParam(1) As SqlParameter

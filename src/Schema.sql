@@ -68,6 +68,7 @@ INSERT INTO sysProcedures (Name, Body) VALUES
     FieldGroupby = @FieldGroupby, FieldSize = @FieldSize, FieldType = @FieldType, DTable = @DTable, STT = @STT, Align = @Align
     WHERE FieldID = @FieldID AND FieldGroup = @FieldGroup'),
 ('sp_htHienThiTruong_Delete', 'DELETE FROM htHienThiTruong WHERE FieldID = @FieldID'),
+('sp_htHienThiTruong_Delete_New', 'DELETE FROM htHienThiTruong WHERE FieldID = @FieldID AND FieldGroup = @FieldGroup'),
 ('sp_htHienThiTruong_CheckExist', 'SELECT FieldID FROM htHienThiTruong WHERE FieldID = @FieldID'),
 ('sp_htHienThiTruong_CheckExist_New', 'SELECT FieldID FROM htHienThiTruong WHERE FieldID = @FieldID AND FieldGroup = @FieldGroup'),
 
@@ -91,9 +92,9 @@ INSERT INTO sysProcedures (Name, Body) VALUES
 ('sp_htThongKeBieuMau_CheckExist', 'SELECT COUNT(*) FROM htThongKeBieuMau WHERE ID_thong_ke_bieu_mau = @ID_thong_ke_bieu_mau'),
 
 ('sp_htThongKeBieuMauGroups_Load_List', 'SELECT * FROM htThongKeBieuMauGroups WHERE ID_thong_ke_bieu_mau = @ID_thong_ke_bieu_mau ORDER BY rowid'),
--- The caller sends no form: the grouping goes to the newest one, and counts on its own field ID.
+-- The caller sends no statistic column: the grouping counts on its own field ID.
 ('sp_htThongKeBieuMauGroups_Insert', 'INSERT INTO htThongKeBieuMauGroups (ID_thong_ke_bieu_mau, GroupTable, GroupFieldStatistic, GroupFieldID, GroupFieldName, GroupFieldWidth, GroupName)
-    VALUES ((SELECT MAX(ID_thong_ke_bieu_mau) FROM htThongKeBieuMau), @GroupTable, @GroupFieldID, @GroupFieldID, @GroupFieldName, @GroupFieldWidth, @GroupName)'),
+    VALUES (@ID_thong_ke_bieu_mau, @GroupTable, @GroupFieldID, @GroupFieldID, @GroupFieldName, @GroupFieldWidth, @GroupName)'),
 ('sp_htThongKeBieuMauGroups_Update', 'UPDATE htThongKeBieuMauGroups SET GroupFieldID = @GroupFieldID, GroupFieldName = @GroupFieldName,
     GroupFieldWidth = @GroupFieldWidth, GroupName = @GroupName WHERE ID_thong_ke_bieu_mau = @ID_thong_ke_bieu_mau AND GroupTable = @GroupTable'),
 ('sp_htThongKeBieuMauGroups_Delete', 'DELETE FROM htThongKeBieuMauGroups WHERE ID_thong_ke_bieu_mau = @ID_thong_ke_bieu_mau AND GroupTable = @GroupTable'),

@@ -16,17 +16,17 @@ Public Class ThongKeBieuMauGroups_DAL
 
     End Function
     ''' <summary>
-    ''' Only these five values reach the procedure. The object's ID_thong_ke_bieu_mau and
-    ''' GroupFieldStatistic are not sent.
+    ''' Only these six values reach the procedure. The object's GroupFieldStatistic is not sent.
     ''' </summary>
     Public Function Insert_ThongKeBieuMauGroups(obj As ThongKeBieuMauGroups) As Integer
         Try
-            Dim p(4) As SqlParameter
+            Dim p(5) As SqlParameter
             p(0) = New SqlParameter("@GroupTable", obj.GroupTable)
             p(1) = New SqlParameter("@GroupFieldID", obj.GroupFieldID)
             p(2) = New SqlParameter("@GroupFieldName", obj.GroupFieldName)
             p(3) = New SqlParameter("@GroupFieldWidth", obj.GroupFieldWidth)
             p(4) = New SqlParameter("@GroupName", obj.GroupName)
+            p(5) = New SqlParameter("@ID_thong_ke_bieu_mau", obj.ID_thong_ke_bieu_mau)
             Return UDB.ExecuteSP("sp_htThongKeBieuMauGroups_Insert", p)
         Catch ex As Exception
             Throw ex

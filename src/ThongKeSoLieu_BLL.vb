@@ -6,6 +6,8 @@ Public Class ThongKeSoLieu_BLL
     Private mID_thong_ke_bieu_mau As Integer = 0
     Private mGroups As New ThongKeBieuMauGroups
     Private mFieldSearch As New TimKiemNangCaoTruongTimKiem
+    ' The values of the search conditions that GenSQLWhere writes as parameters.
+    Private mParams As New List(Of SqlParameter)
 
     Public Sub New()
     End Sub
@@ -63,7 +65,9 @@ Public Class ThongKeSoLieu_BLL
         SQLWhere = GenSQLWhere(0)
         AddRelation(CategoryViewName, SQLFrom)
 
-        If SQLWhere = "" Then SQLWhere = "1=1"
+        ' The conditions are bracketed, so an OR among them does not escape the filters added below.
+        If SQLWhere = "" Then SQLWhere = "1=1" Else SQLWhere = "(" & SQLWhere & ")"
+        If Dieu_kien <> "" Then SQLWhere += " And (" & Dieu_kien & ")"
 
         If mID_thong_ke_bieu_mau = 1 Or mID_thong_ke_bieu_mau = 2 Or mID_thong_ke_bieu_mau = 4 _
         Or mID_thong_ke_bieu_mau = 5 Or mID_thong_ke_bieu_mau = 6 Or mID_thong_ke_bieu_mau = 8 _
@@ -94,7 +98,7 @@ Public Class ThongKeSoLieu_BLL
         Next
         Dim dvCategoryGroup As New DataView
         Dim strSQL As String = "SELECT " & SQLSelect & ", Count(*) AS Du_lieu FROM " & SQLFrom & " WHERE " & SQLWhere & " GROUP BY " & SQLSelect
-        dvCategoryGroup = Load_Data(strSQL).DefaultView
+        dvCategoryGroup = Load_Data(strSQL, mParams.ToArray()).DefaultView
         Dim TM As Integer
         Dim DTN As Integer
         For i As Integer = 0 To dtThongKeSoLieu.Rows.Count - 1
@@ -158,6 +162,7 @@ Public Class ThongKeSoLieu_BLL
 
     Private Function GenSQLWhere(ByVal DbType As Integer) As String
         Dim strWhere As String = ""
+        mParams.Clear()
         For i As Integer = 0 To mFieldSearch.Count - 1
             Dim TKNC As TimKiemNangCaoTruongTimKiem = mFieldSearch(i)
             If strWhere.Trim() <> "" Then
@@ -190,8 +195,8 @@ Public Class ThongKeSoLieu_BLL
             End If
         End If
         If InStr(FieldID, "(") > 0 And InStr(FieldID, ")") > 0 Then
-            point = InStrRev(FieldID, "(") + 1
-            FieldID.Insert(point, TableName.Trim)
+            point = InStrRev(FieldID, "(")
+            FieldID = FieldID.Insert(point, TableName.Trim)
         Else
             FieldID = TableName.Trim() & FieldID.Trim()
         End If
@@ -212,17 +217,17 @@ Public Class ThongKeSoLieu_BLL
                     If IsDate(Value1) Then
                         Return FieldID.Trim() & Microsoft.VisualBasic.Space(1) & [Operator].Trim() & SQLDate_DayMonYear(Value1.Trim(), DbType)
                     Else
-                        Return FieldID.Trim() & Microsoft.VisualBasic.Space(1) & [Operator].Trim() & Microsoft.VisualBasic.Space(1) & Value1.Trim()
+                        Return FieldID.Trim() & Microsoft.VisualBasic.Space(1) & [Operator].Trim() & Microsoft.VisualBasic.Space(1) & AddParam(Value1.Trim())
                     End If
                 Else
                     If IsDate(Value2) Then
                         Return FieldID.Trim() & Microsoft.VisualBasic.Space(1) & [Operator].Trim() & SQLDate_DayMonYear(Value1.Trim(), DbType) & " AND " & SQLDate_DayMonYear(Value2.Trim(), DbType)
                     Else
-                        Return FieldID.Trim() & Microsoft.VisualBasic.Space(1) & [Operator].Trim() & Microsoft.VisualBasic.Space(1) & Value1.Trim() & " AND " & Value2.Trim()
+                        Return FieldID.Trim() & Microsoft.VisualBasic.Space(1) & [Operator].Trim() & Microsoft.VisualBasic.Space(1) & AddParam(Value1.Trim()) & " AND " & AddParam(Value2.Trim())
                     End If
                 End If
             Case 3, 4
-                Return FieldID.Trim() & Microsoft.VisualBasic.Space(1) & [Operator].Trim() & Microsoft.VisualBasic.Space(1) & Value1.Trim()
+                Return FieldID.Trim() & Microsoft.VisualBasic.Space(1) & [Operator].Trim() & Microsoft.VisualBasic.Space(1) & AddParam(CDbl(Value1.Trim()))
             Case 5  'Yes/No
                 If Value1.Trim() = "?)" Then
                     Return FieldID.Trim() & Microsoft.VisualBasic.Space(1) & [Operator].Trim() & Microsoft.VisualBasic.Space(1) & Value1.Trim()
@@ -233,6 +238,14 @@ Public Class ThongKeSoLieu_BLL
                 Return ""
                 'Lỗi dữ liệu
         End Select
+    End Function
+
+    ''' <summary>
+    ''' Keeps a value typed into a search condition as a parameter and gives its name for the SQL.
+    ''' </summary>
+    Private Function AddParam(ByVal Value As Object) As String
+        mParams.Add(New SqlParameter("@Value" & mParams.Count, Value))
+        Return mParams(mParams.Count - 1).ParameterName
     End Function
 
     Private Sub AddRelation(ByVal ViewName As String, ByRef SQLRelation As String)
@@ -269,10 +282,10 @@ Public Class ThongKeSoLieu_BLL
         Return dt
     End Function
 
-    Private Function Load_Data(ByVal strSQL As String) As DataTable
+    Private Function Load_Data(ByVal strSQL As String, ByVal Params() As SqlParameter) As DataTable
         Dim dt As New DataTable
         Dim obj As New ThongKeSoLieu_DAL
-        dt = obj.Load_Data(strSQL)
+        dt = obj.Load_Data(strSQL, Params)
         Return dt
     End Function
     Public ReadOnly Property Groups() As ThongKeBieuMauGroups

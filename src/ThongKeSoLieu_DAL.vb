@@ -13,9 +13,9 @@ Public Class ThongKeSoLieu_DAL
         Return dt
     End Function
 
-    Public Function Load_Data(ByVal strSQL As String) As DataTable
+    Public Function Load_Data(ByVal strSQL As String, Optional ByVal Params() As SqlParameter = Nothing) As DataTable
         Dim dt As New DataTable
-        dt = UDB.SelectTable(strSQL)
+        dt = UDB.SelectTable(strSQL, Params)
         Return dt
     End Function
 

@@ -28,6 +28,7 @@ Public Class TimKiemTruong_BLL
                     Insert_TimKiemTruong(objTimKiemTruong)
                 End If
             Next
+            Return STT
 
         Catch ex As Exception
             Throw (ex)

@@ -24,9 +24,10 @@ Public Class XCrypto
     ''' </summary>
     Overloads Shared Function SHA(ByVal txt As String) As String
 
-        Dim algo As New SHA1CryptoServiceProvider()
+        Using algo As New SHA1CryptoServiceProvider()
 
-        Return HashData(algo, txt)
+            Return HashData(algo, txt)
+        End Using
 
     End Function
 
@@ -34,29 +35,33 @@ Public Class XCrypto
     ''' 16-byte digest, giving 24 Base64 characters.
     ''' </summary>
     Overloads Shared Function MD5(ByVal txt As String) As String
-        Dim algo As New MD5CryptoServiceProvider()
-        Return HashData(algo, txt)
+        Using algo As New MD5CryptoServiceProvider()
+            Return HashData(algo, txt)
+        End Using
     End Function
 
     ''' <summary>
     ''' 32-byte digest, giving 44 Base64 characters.
     ''' </summary>
     Overloads Shared Function SHA256(ByVal txt As String) As String
-        Dim algo As New SHA256Managed()
-        Return HashData(algo, txt)
+        Using algo As New SHA256Managed()
+            Return HashData(algo, txt)
+        End Using
     End Function
 
     Overloads Shared Function SHA384(ByVal txt As String) As String
-        Dim algo As New SHA384Managed()
-        Return HashData(algo, txt)
+        Using algo As New SHA384Managed()
+            Return HashData(algo, txt)
+        End Using
     End Function
 
     ''' <summary>
     ''' 64-byte digest, giving 88 Base64 characters.
     ''' </summary>
     Overloads Shared Function SHA512(ByVal txt As String) As String
-        Dim algo As New SHA512Managed()
-        Return HashData(algo, txt)
+        Using algo As New SHA512Managed()
+            Return HashData(algo, txt)
+        End Using
     End Function
 
 End Class

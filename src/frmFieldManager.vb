@@ -374,8 +374,9 @@ Public Class frmFieldManager
     Private Sub frmFieldManager_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         ' The gradient runs top to bottom over the whole form (angle 90) and is repainted on every
         ' Paint event.
-        Dim brush As Brush = New LinearGradientBrush(New Rectangle(0, 0, Me.Width, Me.Height), gBgColor1, gBgColor2, 90)
-        e.Graphics.FillRectangle(brush, 0, 0, Me.Width, Me.Height)
+        Using brush As Brush = New LinearGradientBrush(New Rectangle(0, 0, Me.Width, Me.Height), gBgColor1, gBgColor2, 90)
+            e.Graphics.FillRectangle(brush, 0, 0, Me.Width, Me.Height)
+        End Using
     End Sub
 
     Private Sub frmFieldManager_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
@@ -480,7 +481,7 @@ Public Class frmFieldManager
                             clsTruong.Insert_HienThiTruong(objT)
                         End If
                     Else
-                        clsTruong.Delete_HienThiTruong(dv.Item(i)("FieldID").ToString)
+                        clsTruong.Delete_HienThiTruong(dv.Item(i)("FieldID").ToString, dv.Item(i)("FieldGroup").ToString)
                     End If
                 Next
             Else
@@ -565,7 +566,7 @@ Public Class frmFieldManager
                         ' Only ticked rows visible in the view are deleted; rows hidden by the
                         ' filter stay even if ticked.
                         If CBool(dv.Item(i)("Chon")) Then
-                            clsTruong.Delete_HienThiTruong(dv.Item(i)("FieldID").ToString)
+                            clsTruong.Delete_HienThiTruong(dv.Item(i)("FieldID").ToString, dv.Item(i)("FieldGroup").ToString)
                         End If
                     Next
                     cmbID_nhom_truong_SelectedIndexChanged(Nothing, Nothing)

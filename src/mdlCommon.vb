@@ -135,18 +135,22 @@ Public Module mdlCommon
         Try
             fsout = New FileStream(path_new, FileMode.Create)
         Catch ex As Exception
+            fsin.Close()
             Return 0
         End Try
 
-        valBuffer = 0
-        valBuffer = fsin.Read(byteout, 0, Buffer0)
-        Do While valBuffer <> 0
-            fsout.Write(byteout, 0, valBuffer)
+        Try
+            valBuffer = 0
             valBuffer = fsin.Read(byteout, 0, Buffer0)
-        Loop
-
-        fsin.Close()
-        fsout.Close()
+            Do While valBuffer <> 0
+                fsout.Write(byteout, 0, valBuffer)
+                valBuffer = fsin.Read(byteout, 0, Buffer0)
+            Loop
+        Finally
+            ' A failed read or write still releases both files.
+            fsin.Close()
+            fsout.Close()
+        End Try
         Return 1
     End Function
      Public Function Red_file_byte(ByVal path As String, ByRef buff() As Byte) As Integer
@@ -469,6 +473,7 @@ Public Module mdlCommon
         Try
             'Clear du lieu
             If Not ComboBoxName.DataSource Is Nothing Then
+                ComboBoxName.DataSource = Nothing
                 ComboBoxName.Items.Clear()
             End If
             ' Sixteen years, from ten back to five ahead. Each item shows "Y-(Y+1)" with value Y.
@@ -921,7 +926,8 @@ Public Module mdlCommon
     Public Function SoTp(ByVal Tien As String) As String
         Dim S As Byte
 
-        S = Len(Tien.ToString)
+        ' S is the length of the whole part, so the fraction's two digits follow one separator.
+        S = Len(Int(Tien).ToString)
         If S = Len(Tien.ToString) Then
             Tien = 0
         Else

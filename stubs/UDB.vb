@@ -32,8 +32,8 @@ Namespace Global.GarviLin.Machine
         Public Shared Sub SetDBType(ByVal DBType As Integer)
         End Sub
 
-        Public Shared Function SelectTable(ByVal strSQL As String) As DataTable
-            Return Run(strSQL, Nothing, AddressOf Fill)
+        Public Shared Function SelectTable(ByVal strSQL As String, Optional ByVal Params() As SqlParameter = Nothing) As DataTable
+            Return Run(strSQL, Params, AddressOf Fill)
         End Function
 
         Public Shared Function SelectTableSP(ByVal SPName As String, ByVal Params() As SqlParameter) As DataTable

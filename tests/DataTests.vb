@@ -61,9 +61,11 @@ Public Class DataTests
         forms.Update_ThongKeBieuMau(New ThongKeBieuMau With {.Ten_thong_ke_bieu_mau = "Giới tính", .CategoryTable = "hrGioiTinh", .CategoryFieldID = "ID_gioi_tinh", .CategoryFieldName = "Gioi_tinh", .Tieu_de_bieu_mau = "T"}, 2)
         Assert.Equal("2|Giới tính|hrGioiTinh|ID_gioi_tinh|Gioi_tinh|||T|", Line(forms.Load_ThongKeBieuMau_List(2).Rows(0)))
 
-        ' A grouping is sent no form: it goes to the newest one and counts on its own field ID.
-        groups.Insert_ThongKeBieuMauGroups(New ThongKeBieuMauGroups With {.GroupTable = "hrDoTuoi", .GroupFieldID = "ID_do_tuoi", .GroupFieldName = "Ten_do_tuoi", .GroupFieldWidth = 2, .GroupName = "Độ tuổi"})
+        ' A grouping goes to the form it names, the newest or not, and counts on its own field ID.
+        groups.Insert_ThongKeBieuMauGroups(New ThongKeBieuMauGroups With {.ID_thong_ke_bieu_mau = 2, .GroupTable = "hrDoTuoi", .GroupFieldID = "ID_do_tuoi", .GroupFieldName = "Ten_do_tuoi", .GroupFieldWidth = 2, .GroupName = "Độ tuổi"})
         Assert.True(groups.CheckExist_htThongKeBieuMauGroups(2, "hrDoTuoi"))
+        groups.Insert_ThongKeBieuMauGroups(New ThongKeBieuMauGroups With {.ID_thong_ke_bieu_mau = 1, .GroupTable = "hrPhongBan", .GroupFieldID = "ID_phong_ban", .GroupFieldName = "Ten_phong_ban", .GroupName = "Phòng ban"})
+        Assert.True(groups.CheckExist_htThongKeBieuMauGroups(1, "hrPhongBan"))
         groups.Update_ThongKeBieuMauGroups(New ThongKeBieuMauGroups With {.GroupFieldID = "ID_do_tuoi", .GroupFieldName = "Ten_do_tuoi", .GroupFieldWidth = 3, .GroupName = "Tuổi"}, 2, "hrDoTuoi")
         Assert.Equal("2|hrDoTuoi|ID_do_tuoi|ID_do_tuoi|Ten_do_tuoi|3|Tuổi|", Line(groups.Load_ThongKeBieuMauGroups_List(2).Rows(0)))
         groups.Delete_ThongKeBieuMauGroups(2, "hrDoTuoi")
@@ -90,6 +92,11 @@ Public Class DataTests
         tk = New ThongKeSoLieu_BLL(1)
         tk.AddFieldSearch(3, "LIKE", "", "văn", "")
         Assert.Equal("||Tổng cộng|4|0|1|1|1|1", Line(tk.ThongKeSoLieu("").Rows(3)))
+        ' Conditions joined with OR are filtered to working staff as a whole.
+        tk = New ThongKeSoLieu_BLL(1)
+        tk.AddFieldSearch(2, "=", "", "Nữ", "")
+        tk.AddFieldSearch(1, ">=", "Hoặc", 50, "")
+        Assert.Equal("||Tổng cộng|1|4|2|1|1|1", Line(tk.ThongKeSoLieu("").Rows(3)))
         ' A date field's condition, on one date or BETWEEN two, as day/month/year.
         Execute("INSERT INTO htTimKiemTruong (ID, FieldGroup, STT, FieldName, FieldID, FieldType, DTable, DFieldID, DFieldName, WTable) VALUES (5, 1, 5, 'Ngày sinh', 'Ngay_sinh', 2, '', '', '', 'v_hrHoSoChinh')")
         tk = New ThongKeSoLieu_BLL(1)

@@ -29,6 +29,8 @@ Public Class FieldTests
                        group.SelectedValue = 2
                        grid = Ui.Find(Of DataGridView)(fields, "grdViewTruongHienThi")
                        kept = Rows(grid, 3)
+                       ' The same field in another group is not deleted with this group's.
+                       Call New HienThiTruong_BLL().Insert_HienThiTruong(New HienThiTruong With {.FieldID = "Ho_ten", .FieldGroup = 2, .FieldName = "Họ tên"})
                        group.SelectedValue = 1
                        Ui.ClickCell(grid, 1, 0)
                        Ui.ClickCell(grid, 4, 0)
@@ -39,6 +41,7 @@ Public Class FieldTests
         Assert.Equal("Ten_phong_ban:1", added)
         Assert.Equal("Tên phòng ban", kept)
         Assert.Equal("So_hieu,Ngay_sinh,Gioi_tinh,Tuoi", afterDelete)
+        Assert.Equal(2, Scalar("SELECT FieldGroup FROM htHienThiTruong WHERE FieldID = 'Ho_ten'"))
         Assert.Equal({"Đã thêm trường mới thành công !", "Đã cập nhật thành công !", "Chắc chắn bạn muốn xóa các trường đã chọn không?", "Đã xóa trường thành công !"}, screen.Messages)
     End Sub
 
