@@ -89,15 +89,22 @@ Public Class Reports
         ' The template is written under its stored file name in the current working directory,
         ' because LoadDocument is given a path.
         File.WriteAllBytes(Directory.GetCurrentDirectory & "\" & name, data)
-        ' The file is opened as binary Doc format whatever its extension.
-        ReportDoc.LoadDocument(Directory.GetCurrentDirectory & "\" & name, DevExpress.XtraRichEdit.DocumentFormat.Doc)
-        ' Deleting right after loading leaves no copy of the template in the working directory.
-        File.Delete(Directory.GetCurrentDirectory & "\" & name)
+        Try
+            ' The content decides the format, so a .docx template loads as well as a .doc one.
+            ReportDoc.LoadDocument(Directory.GetCurrentDirectory & "\" & name)
+        Finally
+            ' Deleting right after loading, or failing to load, leaves no copy of the template in
+            ' the working directory.
+            File.Delete(Directory.GetCurrentDirectory & "\" & name)
+        End Try
 
     End Sub
-    Public Sub Insert_Report(ReportName As String, ReportFileName As String, ReportGroup As Integer)
-        StoreFile_BaoCaoFileWord(ReportName, ReportFileName, ReportGroup)
-    End Sub
+    ''' <summary>
+    ''' False when the template could not be stored; the reason has been shown.
+    ''' </summary>
+    Public Function Insert_Report(ReportName As String, ReportFileName As String, ReportGroup As Integer) As Boolean
+        Return StoreFile_BaoCaoFileWord(ReportName, ReportFileName, ReportGroup)
+    End Function
     ''' <summary>
     ''' Stores ReportDoc as the new content of template ReportID; its id, name and file name stay.
     ''' </summary>

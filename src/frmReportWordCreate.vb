@@ -55,10 +55,11 @@ Public Class frmReportWordCreate
 
 
     Private Sub frmReportWordCreate_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
-        Dim LGB As Brush = New Drawing2D.LinearGradientBrush( _
+        Using LGB As Brush = New Drawing2D.LinearGradientBrush( _
             New Rectangle(0, 0, Me.Width, Me.Height), _
             gBgColor1, gBgColor2, 90.0F)
-        e.Graphics.FillRectangle(LGB, 0, 0, Me.Width, Me.Height)
+            e.Graphics.FillRectangle(LGB, 0, 0, Me.Width, Me.Height)
+        End Using
     End Sub
 
     Private Sub frmReportWordCreate_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
@@ -130,17 +131,18 @@ Public Class frmReportWordCreate
                 ' The temporary file gets a GUID name, so repeated saves never overwrite each
                 ' other, and the .doc format matches the editor's default save format.
                 Dim fileBaoCao As String = System.IO.Directory.GetCurrentDirectory() & "\" & Guid.NewGuid().ToString() & ".doc"
-                If mReportID <> "" Then
-                    ' Editing replaces the template by deleting the old record before inserting a
-                    ' fresh one; there is no update in place.
-                    rptDB.Delete_BaoCaoFileWord(mReportID)
-                End If
                 Me.richEditControl.SaveDocument(fileBaoCao, DevExpress.XtraRichEdit.DocumentFormat.Doc)
-                rptDB.Insert_Report(txtTen_bao_cao.Text, fileBaoCao, CInt(cmbID_nhom_bao_cao.SelectedValue))
+                Dim stored As Boolean = rptDB.Insert_Report(txtTen_bao_cao.Text, fileBaoCao, CInt(cmbID_nhom_bao_cao.SelectedValue))
                 ' The temporary file is removed only after Insert_Report has been given its path.
                 System.IO.File.Delete(fileBaoCao)
                 Cursor = Cursors.Default
+                ' Insert_Report has shown why the template was not stored; an edited one keeps its
+                ' old record.
+                If Not stored Then Exit Sub
                 If mReportID <> "" Then
+                    ' Editing replaces the template by deleting the old record once the fresh one is
+                    ' stored; there is no update in place.
+                    rptDB.Delete_BaoCaoFileWord(mReportID)
                     Thongbao("Đã cập nhật mẫu báo cáo mới thành công !", MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)
                 Else
                     Thongbao("Đã bổ sung thêm mẫu báo cáo mới thành công !", MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)

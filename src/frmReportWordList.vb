@@ -44,9 +44,9 @@ Public Class frmReportWordList
                 Dim rowFilter As String = "1=1"
                 ' A selected value of zero or below means no group filter.
                 If cmbID_nhom_bao_cao.SelectedValue > 0 Then rowFilter &= " AND ReportGroup=" & cmbID_nhom_bao_cao.SelectedValue.ToString
-                ' Single quotes are doubled so a name containing an apostrophe still forms a valid
-                ' filter expression. The match is on the start of the name.
-                If txtTen_bao_cao.Text <> "" Then rowFilter &= " AND ReportName LIKE '" & Replace(txtTen_bao_cao.Text, "'", "''") & "%'"
+                ' Single quotes are doubled and *, %, [ and ] bracketed so a name containing them
+                ' still forms a valid filter expression. The match is on the start of the name.
+                If txtTen_bao_cao.Text <> "" Then rowFilter &= " AND ReportName LIKE '" & Replace(System.Text.RegularExpressions.Regex.Replace(txtTen_bao_cao.Text, "[\[\]*%]", "[$0]"), "'", "''") & "%'"
                 dt.RowFilter = rowFilter
                 ' Count of rows left visible after filtering.
                 Me.lblSo_bao_cao.Text = dt.Count
@@ -66,6 +66,7 @@ Public Class frmReportWordList
             objList.Load_Report(ReportID, Me.richEditControl.Document)
             Me.Cursor = Cursors.Default
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
             Call Thongbao(ex.Message, MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)
         End Try
     End Sub
@@ -80,6 +81,7 @@ Public Class frmReportWordList
                 Me.grdViewBaoCao.DataSource = objList.Load_Report_List().DefaultView
                 cmbID_nhom_bao_cao_SelectedIndexChanged(Nothing, Nothing)
             End If
+            objTemp.Dispose()
         Catch ex As Exception
             Call Thongbao(ex.Message, MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)
         End Try
@@ -101,6 +103,7 @@ Public Class frmReportWordList
             Else
                 Thongbao("Không có báo cáo nào để sửa !", MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)
             End If
+            objTemp.Dispose()
         Catch ex As Exception
             Call Thongbao(ex.Message, MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)
         End Try

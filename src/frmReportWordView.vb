@@ -50,8 +50,9 @@ Public Class frmReportWordView
 
     Private Sub frmReportWordView_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         Dim rect As Rectangle = New Rectangle(0, 0, Me.Width, Me.Height)
-        Dim brush As Brush = New System.Drawing.Drawing2D.LinearGradientBrush(rect, gBgColor1, gBgColor2, 90) 'design paint Managerment
-        e.Graphics.FillRectangle(brush, 0, 0, Me.Width, Me.Height)
+        Using brush As Brush = New System.Drawing.Drawing2D.LinearGradientBrush(rect, gBgColor1, gBgColor2, 90) 'design paint Managerment
+            e.Graphics.FillRectangle(brush, 0, 0, Me.Width, Me.Height)
+        End Using
     End Sub
 
     Private Sub frmReportWordView_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
@@ -70,9 +71,9 @@ Public Class frmReportWordView
                 ' gives "1=1 AND ReportGroup=2 AND ReportName LIKE 'Ba%'".
                 Dim str As String = "1=1"
                 If cmbID_nhom_bao_cao.SelectedValue > 0 Then str &= " AND ReportGroup=" & cmbID_nhom_bao_cao.SelectedValue.ToString
-                ' Doubling single quotes keeps a name containing ' valid inside the RowFilter
-                ' literal.
-                If txtTen_bao_cao.Text <> "" Then str &= " AND ReportName LIKE '" & txtTen_bao_cao.Text.Replace("'", "''") & "%'"
+                ' Doubling single quotes and bracketing *, %, [ and ] keeps a name containing them
+                ' valid inside the RowFilter literal.
+                If txtTen_bao_cao.Text <> "" Then str &= " AND ReportName LIKE '" & System.Text.RegularExpressions.Regex.Replace(txtTen_bao_cao.Text, "[\[\]*%]", "[$0]").Replace("'", "''") & "%'"
                 dtv.RowFilter = str
             End If
         Catch ex As Exception
@@ -96,6 +97,7 @@ Public Class frmReportWordView
             End If
             Me.Cursor = Cursors.Default
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
             Call Thongbao(ex.Message, MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)
         End Try
     End Sub
@@ -146,10 +148,15 @@ Public Class frmReportWordView
                 ' view; with no current cell the name stays empty.
                 FileName = DataView.Item(grdViewBaoCao.CurrentCell.RowIndex)("ReportName").ToString
             End If
-            richEditControl.ExportToPdf(PDFFile)
-            objReport.StoreFile_FileUpload(PDFFile, FileName, mRowID, mTableName, mID_can_bo, mFileSource, mFileType, mUserName)
-            File.Delete(PDFFile)
-            Call Thongbao("Đã lưu trữ file thành công !", MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)
+            Dim stored As Boolean
+            Try
+                richEditControl.ExportToPdf(PDFFile)
+                stored = objReport.StoreFile_FileUpload(PDFFile, FileName, mRowID, mTableName, mID_can_bo, mFileSource, mFileType, mUserName)
+            Finally
+                File.Delete(PDFFile)
+            End Try
+            ' A failed upload has shown its reason already.
+            If stored Then Call Thongbao("Đã lưu trữ file thành công !", MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)
         Catch ex As Exception
             Call Thongbao(ex.Message, MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)
         End Try
@@ -161,6 +168,7 @@ Public Class frmReportWordView
             Dim frm As New frmFileUploadDocument
             ' Before any template is clicked, mTableName is still empty.
             frm.ShowDialog(mTableName, mID_can_bo, mFileSource, mFileType, mUserName)
+            frm.Dispose()
         Catch ex As Exception
             Call Thongbao(ex.Message, MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)
         End Try
@@ -169,11 +177,13 @@ Public Class frmReportWordView
     Private Sub cmdEditReport_Click(sender As System.Object, e As System.EventArgs) Handles cmdEditReport.Click
         Dim frm As New frmReportWordCreate
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub cmdAddReport_Click(sender As System.Object, e As System.EventArgs) Handles cmdAddReport.Click
         Dim frm As New frmReportWordCreate
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub cmdViewData_Click(sender As System.Object, e As System.EventArgs) Handles cmdViewData.Click

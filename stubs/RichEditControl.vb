@@ -1,8 +1,9 @@
 ' Stand-in for DevExpress's rich editor (DevExpress.XtraRichEdit), which can't be had here: an editing
 ' control that keeps the document as plain text, with the members the forms and Reports call.
 ' Doc is kept as RTF, which Word opens; OpenXml writes a real .docx of the text; LoadDocument reads
-' both back, and the paragraphs of any .docx. ExportToPdf writes a plain PDF of the text, and Print,
-' with no printer here, writes each copy as such a PDF into the folder "print" of the current directory.
+' both back, and the paragraphs of any .docx, in the format given or as the content shows. ExportToPdf
+' writes a plain PDF of the text, and Print, with no printer here, writes each copy as such a PDF into
+' the folder "print" of the current directory.
 Imports System.ComponentModel
 Imports System.Globalization
 Imports System.IO.Compression
@@ -31,15 +32,17 @@ Namespace Global.DevExpress.XtraRichEdit
         End Sub
 
         Public Sub LoadDocument(ByVal path As String)
-            LoadDocument(path, Options.Import.FallbackFormat)
+            LoadDocument(path, DocumentFormat.Undefined)
         End Sub
 
         ''' <summary>
-        ''' The content decides: a zip is read as .docx, anything else as RTF, the Doc format here.
+        ''' A format given is read as that format. Undefined lets the content decide: a zip is read
+        ''' as .docx, anything else in the fallback format, RTF being the Doc format here.
         ''' </summary>
         Public Sub LoadDocument(ByVal path As String, ByVal format As DocumentFormat)
             Dim data() As Byte = File.ReadAllBytes(path)
-            If data.Length > 1 AndAlso data(0) = AscW("P"c) AndAlso data(1) = AscW("K"c) Then
+            If format = DocumentFormat.Undefined Then format = If(data.Length > 1 AndAlso data(0) = AscW("P"c) AndAlso data(1) = AscW("K"c), DocumentFormat.OpenXml, Options.Import.FallbackFormat)
+            If format = DocumentFormat.OpenXml Then
                 Text = ReadDocx(path)
             Else
                 Text = ReadRtf(Encoding.GetEncoding(1252).GetString(data))
@@ -291,6 +294,10 @@ Namespace Global.DevExpress.XtraRichEdit.API.Native
             Editor.Text = text
             Return count
         End Function
+
+        Public Sub LoadDocument(ByVal path As String)
+            Editor.LoadDocument(path)
+        End Sub
 
         Public Sub LoadDocument(ByVal path As String, ByVal format As DocumentFormat)
             Editor.LoadDocument(path, format)

@@ -129,6 +129,43 @@ Public Class TemplateTests
     End Sub
 
     <Fact>
+    Public Sub An_edit_that_cannot_be_stored_keeps_the_old_template()
+        MakeTemplate("Lý lịch", 1, "Họ tên: [Ho_ten]")
+        Scalar("UPDATE sysProcedures SET Name = 'off' WHERE Name = 'sp_htBaoCaoFileWord_Insert' RETURNING Name")
+        Dim list As New frmReportWordList
+        Dim screen As New Ui
+        screen.OnForm(Of frmReportWordCreate)(
+            Sub(f)
+                Editor(f).Text = "Họ và tên: [Ho_ten]"
+                Ui.Click(f, "cmdSaveReport")
+                Ui.Click(f, "cmdClose")
+            End Sub)
+        screen.Answer(MsgBoxResult.Ok)
+        screen.Run(Sub()
+                   list.Show()
+                   Dim grid As DataGridView = Ui.Find(Of DataGridView)(list, "grdViewBaoCao")
+                   grid.CurrentCell = grid(0, 0)
+                   Ui.Click(list, "cmdEditReport")
+               End Sub)
+        Assert.Equal({"Could not find stored procedure 'sp_htBaoCaoFileWord_Insert'."}, screen.Messages)
+        Assert.Equal("Lý lịch", Scalar("SELECT ReportName FROM htBaoCaoFileWord"))
+        list.Close()
+    End Sub
+
+    <Fact>
+    Public Sub A_template_stored_from_a_docx_file_loads()
+        ' Joined with "\" as the template screen does, so the stored name is gioi_thieu.docx.
+        Dim docx As String = Folder & "\gioi_thieu.docx"
+        File.Move(WordFile({"GIẤY GIỚI THIỆU"}, {"Ông/bà ", "[Ho_ten]"}), docx)
+        Dim rp As New Reports
+        rp.Insert_Report("Giới thiệu", docx, 1)
+        Using doc As New RichEditControl
+            rp.Load_Report(rp.Load_Report_List().Rows(0)("ReportID").ToString, doc.Document)
+            Assert.Equal("GIẤY GIỚI THIỆU" & vbCrLf & "Ông/bà [Ho_ten]", doc.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub A_template_without_a_name_or_group_is_refused()
         Dim create As New frmReportWordCreate
         Dim screen As New Ui
