@@ -24,8 +24,9 @@ Public Class frmReportWordList
     End Sub
     Private Sub frmReportWordList_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         ' A 90 degree angle blends from top to bottom across the whole form.
-        Dim aBrush As Brush = New LinearGradientBrush(New Rectangle(0, 0, Me.Width, Me.Height), gBgColor1, gBgColor2, 90.0F)
-        e.Graphics.FillRectangle(aBrush, 0, 0, Me.Width, Me.Height)
+        Using aBrush As Brush = New LinearGradientBrush(New Rectangle(0, 0, Me.Width, Me.Height), gBgColor1, gBgColor2, 90.0F)
+            e.Graphics.FillRectangle(aBrush, 0, 0, Me.Width, Me.Height)
+        End Using
     End Sub
     Private Sub frmReportWordList_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         ' Reaches the form first because KeyPreview is on.
