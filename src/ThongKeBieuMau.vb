@@ -146,7 +146,7 @@ Public Class ThongKeBieuMauGroups
     ''' <summary>
     ''' Default property, so callers write obj(i). idx must be in 0 to Count-1.
     ''' </summary>
-    Default Property a(idx As Integer) As ThongKeBieuMauGroups
+    Default Property Item(idx As Integer) As ThongKeBieuMauGroups
         Get
             Return CType(mGroups(idx), ThongKeBieuMauGroups)
         End Get

@@ -14,7 +14,7 @@ Public Class TimKiemNangCaoTruongTimKiem
             Return mFields.Count
         End Get
     End Property
-    Default Property a(idx As Integer) As TimKiemNangCaoTruongTimKiem
+    Default Property Item(idx As Integer) As TimKiemNangCaoTruongTimKiem
         Get
             Return CType(mFields(idx), TimKiemNangCaoTruongTimKiem)
         End Get
