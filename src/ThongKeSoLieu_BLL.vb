@@ -62,7 +62,7 @@ Public Class ThongKeSoLieu_BLL
         Dim SQLFrom As String = "v_hrHoSoChinh"
         Dim SQLWhere As String = "1=1"
         SQLFrom = GenSQLRelation()
-        SQLWhere = GenSQLWhere(0)
+        SQLWhere = GenSQLWhere(DatabaseType.SQLServer)
         AddRelation(CategoryViewName, SQLFrom)
 
         ' The conditions are bracketed, so an OR among them does not escape the filters added below.
@@ -83,8 +83,7 @@ Public Class ThongKeSoLieu_BLL
             SQLWhere += " And ID_trang_thai_lam_viec = 1 And Hieu_luc_hop_dong = 1"
         End If
         For intGroupIDx As Integer = 0 To mGroups.Count - 1
-            Dim Group As New ThongKeBieuMauGroups
-            Group = mGroups(intGroupIDx)
+            Dim Group As ThongKeBieuMauGroups = mGroups(intGroupIDx)
             Dim dtGroupTable As DataTable = Group.dtGroupTable
             For r As Integer = 0 To dtGroupTable.Rows.Count - 1
                 dtThongKeSoLieu.Columns.Add("Group" & Group.GroupFieldID.ToString & "_" & dtGroupTable.Rows(r).Item(Group.GroupFieldID).ToString, GetType(Double))
@@ -96,23 +95,21 @@ Public Class ThongKeSoLieu_BLL
             End If
             AddRelation(Group.GroupViewName, SQLFrom)
         Next
-        Dim dvCategoryGroup As New DataView
         Dim strSQL As String = "SELECT " & SQLSelect & ", Count(*) AS Du_lieu FROM " & SQLFrom & " WHERE " & SQLWhere & " GROUP BY " & SQLSelect
-        dvCategoryGroup = Load_Data(strSQL, mParams.ToArray()).DefaultView
-        Dim TM As Integer
-        Dim DTN As Integer
+        Dim dvCategoryGroup As DataView = Load_Data(strSQL, mParams.ToArray()).DefaultView
+        Dim Tu_tuoi As Integer
+        Dim Den_tuoi As Integer
         For i As Integer = 0 To dtThongKeSoLieu.Rows.Count - 1
             For intGroupIDx As Integer = 0 To mGroups.Count - 1
-                Dim Group As New ThongKeBieuMauGroups
-                Group = mGroups(intGroupIDx)
+                Dim Group As ThongKeBieuMauGroups = mGroups(intGroupIDx)
                 Dim dtGroupTable As DataTable = Group.dtGroupTable
                 For r As Integer = 0 To dtGroupTable.Rows.Count - 1
                     Dim ColumnName As String = "Group" & Group.GroupFieldID.ToString & "_" & dtGroupTable.Rows(r).Item(Group.GroupFieldID).ToString
                     Dim Filter As String
                     If Group.GroupTable = "hrDoTuoi" Then
-                        TM = dtGroupTable.Rows(r).Item("Tu_tuoi").ToString
-                        DTN = dtGroupTable.Rows(r).Item("Den_tuoi").ToString
-                        Filter = CategoryFieldID & "=" & dtThongKeSoLieu.Rows(i).Item(CategoryFieldID).ToString & " AND Tuoi >=" & TM.ToString & " AND Tuoi <=" & DTN.ToString
+                        Tu_tuoi = dtGroupTable.Rows(r).Item("Tu_tuoi").ToString
+                        Den_tuoi = dtGroupTable.Rows(r).Item("Den_tuoi").ToString
+                        Filter = CategoryFieldID & "=" & dtThongKeSoLieu.Rows(i).Item(CategoryFieldID).ToString & " AND Tuoi >=" & Tu_tuoi.ToString & " AND Tuoi <=" & Den_tuoi.ToString
                     Else
                         Filter = CategoryFieldID & "=" & dtThongKeSoLieu.Rows(i).Item(CategoryFieldID).ToString & " AND " & Group.GroupFieldStatistic & "='" & dtGroupTable.Rows(r).Item(Group.GroupFieldID).ToString & "'"
                     End If
@@ -140,8 +137,7 @@ Public Class ThongKeSoLieu_BLL
         dr = dtThongKeSoLieu.NewRow
 
         For intGroupIDx As Integer = 0 To mGroups.Count - 1
-            Dim Group As New ThongKeBieuMauGroups
-            Group = mGroups(intGroupIDx)
+            Dim Group As ThongKeBieuMauGroups = mGroups(intGroupIDx)
             Dim dtGroupTable As DataTable = Group.dtGroupTable
 
             For r As Integer = 0 To dtGroupTable.Rows.Count - 1
@@ -263,11 +259,11 @@ Public Class ThongKeSoLieu_BLL
     Private Function SQLDate_DayMonYear(ByVal sDate As Object, ByVal DbType As Integer) As String
         sDate = CDate(sDate)
         Dim strMonth, strDay, strYear, strDate As String
-        strMonth = IIf(FormatNumber(Month(CDate(sDate)), 0, -1, Microsoft.VisualBasic.TriState.UseDefault, Microsoft.VisualBasic.TriState.UseDefault).ToString.Length = 1, "0" & Month(CDate(sDate)), FormatNumber(Month(CDate(sDate)), 0, -1, Microsoft.VisualBasic.TriState.UseDefault, Microsoft.VisualBasic.TriState.UseDefault))
-        strDay = IIf(FormatNumber(DateAndTime.Day(CDate(sDate)), 0, -1, Microsoft.VisualBasic.TriState.UseDefault, Microsoft.VisualBasic.TriState.UseDefault).ToString.Length = 1, "0" & FormatNumber(DateAndTime.Day(CDate(sDate)), 0, -1, Microsoft.VisualBasic.TriState.UseDefault, Microsoft.VisualBasic.TriState.UseDefault), FormatNumber(DateAndTime.Day(CDate(sDate)), 0, -1, Microsoft.VisualBasic.TriState.UseDefault, Microsoft.VisualBasic.TriState.UseDefault))
-        strYear = Year(CDate(sDate))
+        strMonth = IIf(FormatNumber(Month(sDate), 0, -1, Microsoft.VisualBasic.TriState.UseDefault, Microsoft.VisualBasic.TriState.UseDefault).ToString.Length = 1, "0" & Month(sDate), FormatNumber(Month(sDate), 0, -1, Microsoft.VisualBasic.TriState.UseDefault, Microsoft.VisualBasic.TriState.UseDefault))
+        strDay = IIf(FormatNumber(DateAndTime.Day(sDate), 0, -1, Microsoft.VisualBasic.TriState.UseDefault, Microsoft.VisualBasic.TriState.UseDefault).ToString.Length = 1, "0" & FormatNumber(DateAndTime.Day(sDate), 0, -1, Microsoft.VisualBasic.TriState.UseDefault, Microsoft.VisualBasic.TriState.UseDefault), FormatNumber(DateAndTime.Day(sDate), 0, -1, Microsoft.VisualBasic.TriState.UseDefault, Microsoft.VisualBasic.TriState.UseDefault))
+        strYear = Year(sDate)
         strDate = strDay & "/" & strMonth & "/" & strYear
-        If DbType = 1 Then
+        If DbType = DatabaseType.Oracle Then
             strDate = " to_date('" & strDate & "','mm/dd/yyyy')"
         Else
             strDate = "'" & strDate & "'"
@@ -276,17 +272,13 @@ Public Class ThongKeSoLieu_BLL
     End Function
 
     Private Function Load_Table(ByVal TableName As String) As DataTable
-        Dim dt As New DataTable
         Dim obj As New ThongKeSoLieu_DAL
-        dt = obj.Load_Table(TableName)
-        Return dt
+        Return obj.Load_Table(TableName)
     End Function
 
     Private Function Load_Data(ByVal strSQL As String, ByVal Params() As SqlParameter) As DataTable
-        Dim dt As New DataTable
         Dim obj As New ThongKeSoLieu_DAL
-        dt = obj.Load_Data(strSQL, Params)
-        Return dt
+        Return obj.Load_Data(strSQL, Params)
     End Function
     Public ReadOnly Property Groups() As ThongKeBieuMauGroups
         Get

@@ -8,15 +8,11 @@ Public Class ThongKeSoLieu_DAL
 
 
     Public Function Load_Table(ByVal TableName As String) As DataTable
-        Dim dt As New DataTable
-        dt = UDB.SelectTable("SELECT 0 AS STT, * FROM " & TableName)
-        Return dt
+        Return UDB.SelectTable("SELECT 0 AS STT, * FROM " & TableName)
     End Function
 
     Public Function Load_Data(ByVal strSQL As String, Optional ByVal Params() As SqlParameter = Nothing) As DataTable
-        Dim dt As New DataTable
-        dt = UDB.SelectTable(strSQL, Params)
-        Return dt
+        Return UDB.SelectTable(strSQL, Params)
     End Function
 
 End Class
