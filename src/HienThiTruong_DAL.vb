@@ -17,8 +17,7 @@ Public Class HienThiTruong_DAL
             ' WHERE 1=2 returns no rows, so only the column schema comes back. ViewName goes into
             ' the text directly, so it must pass through QuoteViewName.
             Dim sSQL As String = "SELECT * FROM " & QuoteViewName(ViewName) & " WHERE 1=2"
-            Dim dtHienThiTruong As DataTable = UDB.SelectTable(sSQL)
-            Return dtHienThiTruong
+            Return UDB.SelectTable(sSQL)
         Catch ex As Exception
             Throw ex
         End Try

@@ -12,8 +12,7 @@ Public Class TimKiemTruong_DAL
 
             ' WHERE 1=2 matches no row, so only the column schema comes back. TableName goes into
             ' the SQL text as is and must name a table or view.
-            Dim dtTable As DataTable = UDB.SelectTable("SELECT * FROM " & TableName & " WHERE 1=2")
-            Return dtTable
+            Return UDB.SelectTable("SELECT * FROM " & TableName & " WHERE 1=2")
         Catch ex As Exception
             Throw (ex)
         End Try
