@@ -10,8 +10,8 @@ Public Class frmFieldManager
     ''' </summary>
     Private Sub Load_TruongHienThi_List(ByVal FieldGroup As Integer)
         Try
-            Dim clsReportGroup As New Reports
-            Dim dt As DataTable = clsReportGroup.Load_TruongHienThi_List(FieldGroup)
+            Dim clsReport As New Reports
+            Dim dt As DataTable = clsReport.Load_TruongHienThi_List(FieldGroup)
             grdViewTruongHienThi.DataSource = dt.DefaultView
 
         Catch ex As Exception
@@ -24,8 +24,8 @@ Public Class frmFieldManager
     ''' </summary>
     Private Sub Load_TruongTimKiem_List(ByVal FieldGroup As Integer)
         Try
-            Dim clsReportGroup As New Reports
-            Dim dt As DataTable = clsReportGroup.Load_TruongTimKiem_List(FieldGroup)
+            Dim clsReport As New Reports
+            Dim dt As DataTable = clsReport.Load_TruongTimKiem_List(FieldGroup)
             grdViewTruongTimKiem.DataSource = dt.DefaultView
 
         Catch ex As Exception
@@ -361,10 +361,10 @@ Public Class frmFieldManager
     Private Sub frmFieldManager_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             Dim clsReportGroup As New Reports
-            Dim dt As DataView = clsReportGroup.Load_ReportGroup_List.DefaultView
+            Dim dv As DataView = clsReportGroup.Load_ReportGroup_List.DefaultView
             SetUpDataGridView(grdViewTruongHienThi)
             SetUpDataGridView(grdViewTruongTimKiem)
-            FillCombo(cmbID_nhom_truong, dt, "FieldGroup", "GroupName")
+            FillCombo(cmbID_nhom_truong, dv, "FieldGroup", "GroupName")
 
         Catch ex As Exception
             Thongbao(ex.Message, MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)

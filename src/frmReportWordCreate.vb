@@ -95,9 +95,9 @@ Public Class frmReportWordCreate
     End Sub
 
     ''' <summary>
-    ''' Despite its name, this handles DoubleClick and does the same insert as the Add Field button.
+    ''' Does the same insert as the Add Field button.
     ''' </summary>
-    Private Sub lvFieldList_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvFieldList.DoubleClick
+    Private Sub lvFieldList_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvFieldList.DoubleClick
         Try
             Dim position As DevExpress.XtraRichEdit.API.Native.DocumentPosition = Me.richEditControl.Document.CaretPosition
 

@@ -7,10 +7,10 @@ Public Class frmReportWordList
         Try
             Dim objList As New Reports
             Dim rd As DataTable = objList.Load_ReportGroup_List()
-            Dim dt As DataView = rd.DefaultView
+            Dim dv As DataView = rd.DefaultView
             ' Only report groups whose FieldGroup is below 200 are offered in the group filter.
-            dt.RowFilter = "FieldGroup < '200'"
-            Call FillCombo(Me.cmbID_nhom_bao_cao, dt, "FieldGroup", "GroupName")
+            dv.RowFilter = "FieldGroup < '200'"
+            Call FillCombo(Me.cmbID_nhom_bao_cao, dv, "FieldGroup", "GroupName")
 
             'Thiết lập DataGridView
             Call SetUpDataGridView(Me.grdViewBaoCao)
@@ -39,7 +39,7 @@ Public Class frmReportWordList
             ' The filter events can fire before Load binds the grid, so nothing is filtered until
             ' a DataSource exists.
             If Not Me.grdViewBaoCao.DataSource Is Nothing Then
-                Dim dt As DataView = Me.grdViewBaoCao.DataSource
+                Dim dv As DataView = Me.grdViewBaoCao.DataSource
                 ' "1=1" lets every condition be appended with " AND ". With group 3 and text "Ha",
                 ' the filter is "1=1 AND ReportGroup=3 AND ReportName LIKE 'Ha%'".
                 Dim rowFilter As String = "1=1"
@@ -48,9 +48,9 @@ Public Class frmReportWordList
                 ' Single quotes are doubled and *, %, [ and ] bracketed so a name containing them
                 ' still forms a valid filter expression. The match is on the start of the name.
                 If txtTen_bao_cao.Text <> "" Then rowFilter &= " AND ReportName LIKE '" & Replace(System.Text.RegularExpressions.Regex.Replace(txtTen_bao_cao.Text, "[\[\]*%]", "[$0]"), "'", "''") & "%'"
-                dt.RowFilter = rowFilter
+                dv.RowFilter = rowFilter
                 ' Count of rows left visible after filtering.
-                Me.lblSo_bao_cao.Text = dt.Count
+                Me.lblSo_bao_cao.Text = dv.Count
             End If
         Catch ex As Exception
             Call Thongbao(ex.Message, MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)
@@ -114,9 +114,9 @@ Public Class frmReportWordList
             If Not grdViewBaoCao.CurrentRow Is Nothing Then
                 ' Only an explicit Yes deletes.
                 If Thongbao("Chắc chắn bạn muốn xóa báo cáo này không ?", vbCritical + vbYesNo, "Thông báo", ContentAlignment.MiddleCenter) = MsgBoxResult.Yes Then
-                    Dim InterviewID As String = grdViewBaoCao.CurrentRow.DataBoundItem("ReportID").ToString()
+                    Dim ReportID As String = grdViewBaoCao.CurrentRow.DataBoundItem("ReportID").ToString()
                     Dim objReport As New Reports
-                    objReport.Delete_BaoCaoFileWord(InterviewID)
+                    objReport.Delete_BaoCaoFileWord(ReportID)
                     Me.grdViewBaoCao.DataSource = objReport.Load_Report_List().DefaultView
                     cmbID_nhom_bao_cao_SelectedIndexChanged(Nothing, Nothing)
                     Thongbao("Đã xóa báo cáo thành công !", MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)

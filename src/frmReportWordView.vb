@@ -102,7 +102,7 @@ Public Class frmReportWordView
         End Try
     End Sub
 
-    Private Sub cmdViewReport_Click(sender As System.Object, e As System.EventArgs) Handles cmdExportWordReport.Click
+    Private Sub cmdExportWordReport_Click(sender As System.Object, e As System.EventArgs) Handles cmdExportWordReport.Click
         With SaveFileDialog
             .InitialDirectory = Application.StartupPath
             .Filter = "Tệp Word|*.doc|Tệp Word 2007|*.docx"
@@ -120,7 +120,7 @@ Public Class frmReportWordView
         End If
     End Sub
 
-    Private Sub cmdPrintReport_Click_1(sender As System.Object, e As System.EventArgs) Handles cmdPrintReport.Click
+    Private Sub cmdPrintReport_Click(sender As System.Object, e As System.EventArgs) Handles cmdPrintReport.Click
         Try
             Dim So_ban_in As Integer = 1
             ' Non-numeric text keeps 1 copy; 0 or a negative number prints nothing.
@@ -134,7 +134,7 @@ Public Class frmReportWordView
         End Try
     End Sub
 
-    Private Sub cmdStoreReport_Click(sender As System.Object, e As System.EventArgs) Handles cmdStoreReportAdd.Click
+    Private Sub cmdStoreReportAdd_Click(sender As System.Object, e As System.EventArgs) Handles cmdStoreReportAdd.Click
         'Lưu trữ
         Try
             Dim objReport As New Reports
