@@ -20,21 +20,21 @@ Public Class FileUploadDocument
         mFileType = FileType
         mUserName = UserName
 
-        Dim mReport As New Reports
+        Dim myReports As New Reports
         SetUpDataGridView(grdViewFileUpload)
-        grdViewFileUpload.DataSource = mReport.Load_File_List(mTableName, mRowID, ID_can_bo).DefaultView
+        grdViewFileUpload.DataSource = myReports.Load_File_List(mTableName, mRowID, ID_can_bo).DefaultView
     End Sub
     Public Sub Load_FileUpload_CanBo(ByVal ID_can_bo As Integer, ByVal UserName As String)
         mUserName = UserName
         mID_can_bo = ID_can_bo
-        Dim mReport As New Reports
+        Dim myReports As New Reports
         SetUpDataGridView(grdViewFileUpload)
-        grdViewFileUpload.DataSource = mReport.Load_File_List_CanBo(ID_can_bo).DefaultView
+        grdViewFileUpload.DataSource = myReports.Load_File_List_CanBo(ID_can_bo).DefaultView
     End Sub
     Private Sub cmdUploadFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdUploadFile.Click
 
         Dim FileDialog As New System.Windows.Forms.OpenFileDialog
-        Dim mReports As New Reports
+        Dim myReports As New Reports
         Dim FileName As String
         Dim FileNameFull As String
         FileDialog.CheckFileExists = True
@@ -48,20 +48,20 @@ Public Class FileUploadDocument
                 ' Keeps only the part after the last backslash, so "C:\docs\a.pdf" is stored as
                 ' "a.pdf". A name with no backslash gives -1 + 1 = 0 and is kept whole.
                 FileName = FileNameFull.Substring(FileNameFull.LastIndexOf("\"c) + 1)
-                mReports.StoreFile_FileUpload(FileNameFull, FileName, mRowID, mTableName, mID_can_bo, mFileSource, mFileType, mUserName)
+                myReports.StoreFile_FileUpload(FileNameFull, FileName, mRowID, mTableName, mID_can_bo, mFileSource, mFileType, mUserName)
 
             Next
 
             ' Reloads with the same list the control was filled from. Load_FileUpload_CanBo does
             ' not set mUpLoad_Hoso, so the caller must set it to True when using that loader.
             If mUpLoad_Hoso = True Then
-                grdViewFileUpload.DataSource = mReports.Load_File_List_CanBo(mID_can_bo).DefaultView
+                grdViewFileUpload.DataSource = myReports.Load_File_List_CanBo(mID_can_bo).DefaultView
             Else
-                grdViewFileUpload.DataSource = mReports.Load_File_List(mTableName, mRowID, mID_can_bo).DefaultView
+                grdViewFileUpload.DataSource = myReports.Load_File_List(mTableName, mRowID, mID_can_bo).DefaultView
             End If
 
 
-            Thongbao("Đã upload file thành công !", 64, "Thông báo", ContentAlignment.MiddleCenter)
+            Thongbao("Đã upload file thành công !", MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)
         End If
 
     End Sub
@@ -72,22 +72,20 @@ Public Class FileUploadDocument
             FileDialog = New FolderBrowserDialog
             FileDialog.ShowNewFolderButton = True
 
-            Dim SpecialDerectory As Environment.SpecialFolder
             If FileDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-                SpecialDerectory = FileDialog.RootFolder
                 Dim myReports As New Reports
-                Dim FileStream() As Byte
+                Dim FileData() As Byte
                 ' With no current row this throws, and the Catch below shows the message instead
                 ' of downloading.
                 Dim fileID As String = grdViewFileUpload.CurrentRow.DataBoundItem("FileID").ToString
                 Dim FileName As String = ""
-                myReports.DownloadFile_FileUpload(fileID, FileName, FileStream)
+                myReports.DownloadFile_FileUpload(fileID, FileName, FileData)
                 '  Save to your local directory
 
                 Dim localPath As String = FileDialog.SelectedPath & "\" & System.IO.Path.GetFileName(FileName)
                 ' WriteAllBytes replaces a file of the same name already in the chosen folder.
                 ' Process.Start then opens it with its associated program.
-                System.IO.File.WriteAllBytes(localPath, FileStream)
+                System.IO.File.WriteAllBytes(localPath, FileData)
                 System.Diagnostics.Process.Start(localPath)
             End If
         Catch ex As Exception
@@ -97,9 +95,8 @@ Public Class FileUploadDocument
 
     Private Sub cmdDeleteFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDeleteFile.Click
         Try
-            ' 4 + 16 asks Yes/No with the critical icon. Any answer but Yes leaves the file
-            ' untouched.
-            If Thongbao("Chắc chắn bạn muốn xóa file dữ liệu này không?", 4 + 16, "Thông báo", ContentAlignment.MiddleCenter) <> vbYes Then Exit Sub
+            ' Any answer but Yes leaves the file untouched.
+            If Thongbao("Chắc chắn bạn muốn xóa file dữ liệu này không?", MsgBoxStyle.YesNo Or MsgBoxStyle.Critical, "Thông báo", ContentAlignment.MiddleCenter) <> vbYes Then Exit Sub
             Dim myReports As New Reports
             Dim fileID As String = grdViewFileUpload.CurrentRow.DataBoundItem("FileID").ToString
 
@@ -113,9 +110,9 @@ Public Class FileUploadDocument
                 grdViewFileUpload.DataSource = myReports.Load_File_List(mTableName, mRowID, mID_can_bo).DefaultView
             End If
 
-            Call Thongbao("Đã xóa file thành công !", 64, "Thông báo", ContentAlignment.MiddleCenter)
+            Call Thongbao("Đã xóa file thành công !", MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)
         Catch ex As Exception
-            Call Thongbao(ex.Message, 64, "Thông báo", ContentAlignment.MiddleCenter)
+            Call Thongbao(ex.Message, MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)
         End Try
     End Sub
 End Class
