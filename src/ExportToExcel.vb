@@ -102,7 +102,7 @@ Public Class ExportToExcel
                     ' With OfficeXP off, each CRLF becomes a single LF so only one line break
                     ' shows inside the cell. This runs before the comparisons below, so labels
                     ' are matched after the replacement.
-                    If OfficeXP = False Then gtri = gtri.Replace(vbCrLf, Chr(10))
+                    If OfficeXP = False Then gtri = gtri.Replace(vbCrLf, vbLf)
                     ' Labels in this list are left-aligned and everything else is centered.
                     ' Matches are exact, dots and padding spaces included, so a label changed
                     ' in the caller must be changed here too. Any title containing "Lớp" is
@@ -153,7 +153,7 @@ Public Class ExportToExcel
 
                 If title.Value.GetType.FullName <> GetType(System.Drawing.Bitmap).FullName Then
                     Dim gtri As String = title.Value
-                    If OfficeXP = False Then gtri = gtri.Replace(vbCrLf, Chr(10))
+                    If OfficeXP = False Then gtri = gtri.Replace(vbCrLf, vbLf)
                     ' This is the same list as in Write_title with two differences: "BAN KHẢO
                     ' THÍ & QLCL" replaces "BAN KT&QLCL", and the count of leading spaces
                     ' before "Không có đơn hoãn thi" differs. The same title text can
@@ -215,9 +215,9 @@ Public Class ExportToExcel
                                            Optional ByVal font_size As Integer = 12,
                                            Optional ByVal Tieu_de_chuc_danh1 As String = "",
                                            Optional ByVal Tieu_de_chuc_danh2 As String = "")
-        Dim m1 As New frmTrangThai
-        m1.Master_Max = fg.Rows.Count
-        m1.Slave_Max = fg.Cols.Count
+        Dim frmTienTrinh As New frmTrangThai
+        frmTienTrinh.Master_Max = fg.Rows.Count
+        frmTienTrinh.Slave_Max = fg.Cols.Count
         Dim xlsApp As Excel.ApplicationClass = Nothing
         Try
             ' assign excel variable
@@ -276,7 +276,7 @@ Public Class ExportToExcel
                                     If phan_tu.Length = 2 Then tam = "'" + tam
                                     Dim gach_ngang As String() = CStr(tam).Split("-"c)
                                     If gach_ngang.Length = 2 Then tam = "'" + tam
-                                    If OfficeXP = False Then tam = CStr(tam).Replace(vbCrLf, Chr(10))
+                                    If OfficeXP = False Then tam = CStr(tam).Replace(vbCrLf, vbLf)
                             End Select
                             ' Both branches set the text format "@" before Value2, so the
                             ' string is stored as given and leading zeros such as "00123"
@@ -340,7 +340,7 @@ Public Class ExportToExcel
                     End If
                     ' Progress is reported for every grid cell, including cells already
                     ' covered by a merge.
-                    If Hien_thi_tien_trinh Then m1.Show(r, c, "Tiến trình thực hiện")
+                    If Hien_thi_tien_trinh Then frmTienTrinh.Show(r, c, "Tiến trình thực hiện")
                 Next ' next r
             Next ' next c
 
@@ -358,7 +358,7 @@ Public Class ExportToExcel
             ' per-cell fonts there; titles outside the range keep their own fonts.
             rgVBA.Font.Size = font_size
 
-            If Hien_thi_tien_trinh Then m1.Close()
+            If Hien_thi_tien_trinh Then frmTienTrinh.Close()
             ' Excel stays hidden while cells are written and is shown only after the progress
             ' window closes.
             xlsApp.Visible = True
@@ -377,7 +377,7 @@ Public Class ExportToExcel
         Catch ex As Exception
             ' The progress window is closed on any failure, even when Hien_thi_tien_trinh is
             ' off, Excel is shown with what was written, and the error is rethrown to the caller.
-            m1.Close()
+            frmTienTrinh.Close()
             If xlsApp IsNot Nothing Then xlsApp.Visible = True
             Throw ex
         End Try
@@ -393,9 +393,9 @@ Public Class ExportToExcel
                                           Optional ByVal with_color As Boolean = False,
                                           Optional ByVal font_name As String = "Times New Roman",
                                           Optional ByVal font_size As Integer = 12)
-        Dim m1 As New frmTrangThai
-        m1.Master_Max = fg.Rows.Count
-        m1.Slave_Max = fg.Cols.Count
+        Dim frmTienTrinh As New frmTrangThai
+        frmTienTrinh.Master_Max = fg.Rows.Count
+        frmTienTrinh.Slave_Max = fg.Cols.Count
         Try
             Write_title(ws, titles)
 
@@ -430,7 +430,7 @@ Public Class ExportToExcel
                                     If phan_tu.Length = 2 Then tam = "'" + tam
                                     Dim gach_ngang As String() = CStr(tam).Split("-"c)
                                     If gach_ngang.Length = 2 Then tam = "'" + tam
-                                    If OfficeXP = False Then tam = CStr(tam).Replace(vbCrLf, Chr(10))
+                                    If OfficeXP = False Then tam = CStr(tam).Replace(vbCrLf, vbLf)
                             End Select
                             ' Only Ma_sv gets the text format "@" here. In other columns Excel
                             ' converts the written string itself, so "00123" becomes the
@@ -469,7 +469,7 @@ Public Class ExportToExcel
                             Next
                         Next
                     End If
-                    If Hien_thi_tien_trinh Then m1.Show(r, c, "Tiến trình thực hiện")
+                    If Hien_thi_tien_trinh Then frmTienTrinh.Show(r, c, "Tiến trình thực hiện")
                 Next ' next c
             Next ' next r
 
@@ -482,9 +482,9 @@ Public Class ExportToExcel
             rgVBA.Font.Name = font_name
             rgVBA.Font.Size = font_size
 
-            If Hien_thi_tien_trinh Then m1.Close()
+            If Hien_thi_tien_trinh Then frmTienTrinh.Close()
         Catch ex As Exception
-            m1.Close()
+            frmTienTrinh.Close()
             Throw ex
         End Try
     End Sub
@@ -504,9 +504,9 @@ Public Class ExportToExcel
         Dim xlsWorkBook As Object = xlsApplication.WorkBooks.Add
         Dim xlsWorkSheet As Object = xlsWorkBook.WorkSheets(1)
 
-        Dim m1 As New frmTrangThai
-        m1.Master_Max = grdVieew.Rows.Count
-        m1.Slave_Max = grdVieew.Columns.Count
+        Dim frmTienTrinh As New frmTrangThai
+        frmTienTrinh.Master_Max = grdVieew.Rows.Count
+        frmTienTrinh.Slave_Max = grdVieew.Columns.Count
         Try
             Dim mang_toa_do_dau, mang_toa_do_cuoi As String
             Dim rngVBA As Excel.Range
@@ -520,18 +520,18 @@ Public Class ExportToExcel
                 'Xác định ma trận word_table để đánh dấu vùng dữ liệu đã được xử lý. Không cho phép xử lý trùng nhau đối với
                 'các vùng merge: word_table
                 Dim word_table(grdVieew.Rows.Count, grdVieew.Columns.Count) As Boolean
-                ' temp counts written columns, so skipped columns leave no gap. Example: a
+                ' so_cot_da_ghi counts written columns, so skipped columns leave no gap. Example: a
                 ' visible, an image and a visible column with start_col 1 go to sheet columns
                 ' 1 and 2.
-                Dim temp As Integer = 0
+                Dim so_cot_da_ghi As Integer = 0
 
                 For c As Integer = 0 To grdVieew.Columns.Count - 1
                     'Điều đầu tiên là phải phân loại bỏ những cột mà không được hiển thị
                     If grdVieew.Columns(c).GetType.ToString <> "System.Windows.Forms.DataGridViewImageColumn" And grdVieew.Columns(c).GetType.ToString <> "System.Windows.Forms.DataGridViewCheckBoxColumn" Then
                         If grdVieew.Columns(c).Visible Then
                             ' Calculate merged range of Cell (r, c) 
-                            mang_toa_do_dau = Tinh_toado(start_row, temp + start_col)
-                            mang_toa_do_cuoi = Tinh_toado(start_row, temp + start_col)
+                            mang_toa_do_dau = Tinh_toado(start_row, so_cot_da_ghi + start_col)
+                            mang_toa_do_cuoi = Tinh_toado(start_row, so_cot_da_ghi + start_col)
                             rngVBA = .Range(mang_toa_do_dau, mang_toa_do_cuoi)
                             rngVBA.Value2 = grdVieew.Columns(c).HeaderText
                             rngVBA.WrapText = True
@@ -542,11 +542,11 @@ Public Class ExportToExcel
                             ' auto-fitted instead.
                             rngVBA.RowHeight = 25
                             rngVBA.BorderAround(, Excel.XlBorderWeight.xlThin, Excel.XlColorIndex.xlColorIndexAutomatic)
-                            temp = temp + 1
+                            so_cot_da_ghi = so_cot_da_ghi + 1
                         End If
                     End If
                 Next
-                temp = 0
+                so_cot_da_ghi = 0
                 ' Data starts one row below the headers. start_row is restored after the loop
                 ' so the outer border includes the header row.
                 start_row = start_row + 1
@@ -562,8 +562,8 @@ Public Class ExportToExcel
                                     ' cell.
                                     Try
                                         ' Calculate merged range of Cell (r, c) 
-                                        mang_toa_do_dau = Tinh_toado(r + start_row, temp + start_col)
-                                        mang_toa_do_cuoi = Tinh_toado(r + start_row, temp + start_col)
+                                        mang_toa_do_dau = Tinh_toado(r + start_row, so_cot_da_ghi + start_col)
+                                        mang_toa_do_cuoi = Tinh_toado(r + start_row, so_cot_da_ghi + start_col)
                                         rngVBA = .Range(mang_toa_do_dau, mang_toa_do_cuoi)
                                         rngVBA.Merge()
                                         If grdVieew.Columns(c).ValueType IsNot Nothing AndAlso grdVieew.Columns(c).ValueType.Name = "DateTime" Then
@@ -622,9 +622,9 @@ Public Class ExportToExcel
                                     Catch ex As Exception
                                     End Try
                                 End If
-                                If Hien_thi_tien_trinh Then m1.Show(r, c, "Tiến trình thực hiện")
+                                If Hien_thi_tien_trinh Then frmTienTrinh.Show(r, c, "Tiến trình thực hiện")
                             Next
-                            temp = temp + 1
+                            so_cot_da_ghi = so_cot_da_ghi + 1
                         End If
                     End If
                 Next
@@ -632,22 +632,21 @@ Public Class ExportToExcel
                 'Hết toàn bộ đoạn viết theo cách OleObject
                 'Vẽ một khung bao quanh toàn bộ bảng dữ liệu 
                 mang_toa_do_dau = Tinh_toado(start_row, start_col)
-                ' The border spans the header row, Rows.Count data rows and the temp written
-                ' columns.
-                mang_toa_do_cuoi = Tinh_toado(start_row + grdVieew.Rows.Count, start_col + temp - 1)
+                ' The border spans the header row, Rows.Count data rows and the columns written.
+                mang_toa_do_cuoi = Tinh_toado(start_row + grdVieew.Rows.Count, start_col + so_cot_da_ghi - 1)
                 rngVBA = .Range(mang_toa_do_dau, mang_toa_do_cuoi)
                 rngVBA.BorderAround(, Excel.XlBorderWeight.xlMedium, Excel.XlColorIndex.xlColorIndexAutomatic)
                 rngVBA.Font.Name = font_name
                 rngVBA.Font.Size = font_size
             End With
-            If Hien_thi_tien_trinh Then m1.Close()
+            If Hien_thi_tien_trinh Then frmTienTrinh.Close()
             xlsApplication.Visible = True
             xlsWorkSheet = Nothing
             xlsWorkBook = Nothing
             xlsApplication = Nothing
 
         Catch ex As Exception
-            m1.Close()
+            frmTienTrinh.Close()
             ' Excel is not left running hidden: it is shown with what was written.
             xlsApplication.Visible = True
             Throw ex
