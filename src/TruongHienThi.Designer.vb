@@ -30,21 +30,21 @@ Partial Class TruongHienThi
         Dim TreeNode5 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode("Nơi sinh", 1, 1)
         Dim TreeNode6 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode("Thông tin chung", New System.Windows.Forms.TreeNode() {TreeNode1, TreeNode2, TreeNode3, TreeNode4, TreeNode5})
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(TruongHienThi))
-        Me.trvDonVi = New System.Windows.Forms.TreeView()
+        Me.trvTruong = New System.Windows.Forms.TreeView()
         Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
         Me.cmbID_nhom_hien_thi = New System.Windows.Forms.ComboBox()
         Me.lvFieldList = New System.Windows.Forms.ListView()
         Me.SuspendLayout()
         '
-        'trvDonVi
+        'trvTruong
         '
-        Me.trvDonVi.BorderStyle = System.Windows.Forms.BorderStyle.None
-        Me.trvDonVi.CheckBoxes = True
-        Me.trvDonVi.FullRowSelect = True
-        Me.trvDonVi.ImageIndex = 0
-        Me.trvDonVi.ImageList = Me.ImageList1
-        Me.trvDonVi.Location = New System.Drawing.Point(3, 271)
-        Me.trvDonVi.Name = "trvDonVi"
+        Me.trvTruong.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.trvTruong.CheckBoxes = True
+        Me.trvTruong.FullRowSelect = True
+        Me.trvTruong.ImageIndex = 0
+        Me.trvTruong.ImageList = Me.ImageList1
+        Me.trvTruong.Location = New System.Drawing.Point(3, 271)
+        Me.trvTruong.Name = "trvTruong"
         TreeNode1.ImageIndex = 1
         TreeNode1.Name = "Node1"
         TreeNode1.SelectedImageIndex = 1
@@ -68,10 +68,10 @@ Partial Class TruongHienThi
         TreeNode6.Checked = True
         TreeNode6.Name = "Node0"
         TreeNode6.Text = "Thông tin chung"
-        Me.trvDonVi.Nodes.AddRange(New System.Windows.Forms.TreeNode() {TreeNode6})
-        Me.trvDonVi.SelectedImageIndex = 0
-        Me.trvDonVi.Size = New System.Drawing.Size(302, 360)
-        Me.trvDonVi.TabIndex = 27
+        Me.trvTruong.Nodes.AddRange(New System.Windows.Forms.TreeNode() {TreeNode6})
+        Me.trvTruong.SelectedImageIndex = 0
+        Me.trvTruong.Size = New System.Drawing.Size(302, 360)
+        Me.trvTruong.TabIndex = 27
         '
         'ImageList1
         '
@@ -104,14 +104,14 @@ Partial Class TruongHienThi
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.Controls.Add(Me.lvFieldList)
         Me.Controls.Add(Me.cmbID_nhom_hien_thi)
-        Me.Controls.Add(Me.trvDonVi)
+        Me.Controls.Add(Me.trvTruong)
         Me.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(163, Byte))
         Me.Name = "TruongHienThi"
         Me.Size = New System.Drawing.Size(308, 634)
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents trvDonVi As System.Windows.Forms.TreeView
+    Friend WithEvents trvTruong As System.Windows.Forms.TreeView
     Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
     Friend WithEvents cmbID_nhom_hien_thi As System.Windows.Forms.ComboBox
     Friend WithEvents lvFieldList As System.Windows.Forms.ListView

@@ -85,7 +85,7 @@ Public Class FieldTests
         Dim host As New Form, tree As New TruongHienThi
         host.Controls.Add(tree)
         host.Show()
-        Dim nodes As TreeView = Ui.Find(Of TreeView)(tree, "trvDonVi")
+        Dim nodes As TreeView = Ui.Find(Of TreeView)(tree, "trvTruong")
         Assert.Equal(2, nodes.ImageList.Images.Count)
         Assert.Equal(New Size(16, 16), nodes.ImageList.Images(1).Size)
         Assert.Equal(5, nodes.Nodes(0).Nodes.Count)
