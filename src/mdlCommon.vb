@@ -123,8 +123,8 @@ Public Module mdlCommon
         Dim Buffer0 As Integer = 1024 * 1024
         Dim byteout(Buffer0) As Byte
         ' fsin and fsout are Object, so Read, Write and Close bind at run time.
-        Dim fsin As New Object
-        Dim fsout As New Object
+        Dim fsin As Object
+        Dim fsout As Object
         Dim valBuffer As Integer
         Try
 
@@ -158,7 +158,7 @@ Public Module mdlCommon
         ' 576 bytes. Returns 1 once the file has opened, whatever was read, and 0 if it could not
         ' be opened.
         Dim Buffer0 As Integer = 1024 * 1024
-        Dim fs As New Object
+        Dim fs As Object
         Dim n As Integer
         Try
 
