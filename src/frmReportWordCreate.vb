@@ -104,7 +104,7 @@ Public Class frmReportWordCreate
             ' The placeholder uses the item's Name, which holds FieldID, not the displayed
             ' FieldName; for example, FieldID 12 inserts "[12]".
             Dim stringText As String = "[" & lvFieldList.Items(lvFieldList.FocusedItem.Index).Name & "]"
-            CType(richEditControl.Document, DevExpress.XtraRichEdit.API.Native.SubDocument).InsertText(position, stringText)
+            richEditControl.Document.InsertText(position, stringText)
             Thongbao("Đã thêm trường thành công !", MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)
         Catch ex As Exception
             Thongbao(ex.Message, MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)
@@ -116,7 +116,7 @@ Public Class frmReportWordCreate
             Dim position As DevExpress.XtraRichEdit.API.Native.DocumentPosition = Me.richEditControl.Document.CaretPosition
 
             Dim stringText As String = "[" & lvFieldList.Items(lvFieldList.FocusedItem.Index).Name & "]"
-            CType(richEditControl.Document, DevExpress.XtraRichEdit.API.Native.SubDocument).InsertText(position, stringText)
+            richEditControl.Document.InsertText(position, stringText)
             Thongbao("Đã thêm trường thành công !", MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)
         Catch ex As Exception
             Thongbao(ex.Message, MsgBoxStyle.Information, "Thông báo", ContentAlignment.MiddleCenter)
